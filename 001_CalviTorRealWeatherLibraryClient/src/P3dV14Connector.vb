@@ -14,7 +14,7 @@ Public Class P3dV14Connector
 #Region "Variables"
 
     Private WithEvents Connection As SimConnect = Nothing
-    Private WithEvents EventHandler As WindowHandler = Nothing
+    Private WithEvents EventHandler As SimConnectHostForm = Nothing
 
 #End Region
 
@@ -49,11 +49,11 @@ Public Class P3dV14Connector
             Else
                 'Direct connection
                 'Create event handler
-                EventHandler = New WindowHandler
-                EventHandler.ParentConnector = Me
+                EventHandler = New SimConnectHostForm
+                EventHandler.Connector = Me
                 ' The window handler is set up before the connection because its Handle is
                 ' passed to the SimConnect constructor.
-                EventHandler.Initialize()
+                EventHandler.ShowHidden()
 
                 'Connect
                 Connection = New SimConnect("CalviTor Real Weather", EventHandler.Handle, &H402, Nothing, 0)
@@ -440,7 +440,7 @@ Public Class P3dV14Connector
                     CurrentNetworkBridge.Esp_CreateWeatherStation(pCode, pName, pLatitude, pLongitude, pElevation)
                 Next
             Else
-                Connection.WeatherCreateStation(DataRequest.StationCreate, pCode, pName, pLatitude, pLongitude, pElevation)
+                Connection.WeatherCreateStation(DataRequest.RequestCreateWeatherStation, pCode, pName, pLatitude, pLongitude, pElevation)
             End If
         Catch ex As Exception
             HandleException(ex, False)
@@ -456,7 +456,7 @@ Public Class P3dV14Connector
                     CurrentNetworkBridge.Esp_RemoveWeatherStation(pCode)
                 Next
             Else
-                Connection.WeatherRemoveStation(DataRequest.StationRemove, pCode)
+                Connection.WeatherRemoveStation(DataRequest.RequestRemoveWeatherStation, pCode)
             End If
         Catch ex As Exception
             HandleException(ex, False)
@@ -564,7 +564,7 @@ Public Class P3dV14Connector
                     CurrentNetworkBridge.Esp_DisplayText(pText, pSeconds)
                 Next
             Else
-                Connection.Text(SIMCONNECT_TEXT_TYPE.PRINT_WHITE, pSeconds, TextItems.Message, pText)
+                Connection.Text(SIMCONNECT_TEXT_TYPE.PRINT_WHITE, pSeconds, TextItems.None, pText)
             End If
         Catch ex As Exception
             HandleException(ex, False)

@@ -1,12 +1,12 @@
 Imports CalviTor.RealWeather.Library.Client.Connectors
 Imports System.Threading
 
-Friend Class SimConnectHostForm
+Public Class SimConnectHostForm
 
     Private _Connector As EspConnector
     Private _IsReady As Boolean
 
-    Friend Property Connector As EspConnector
+    Public Property Connector As EspConnector
         Get
             Return Me._Connector
         End Get

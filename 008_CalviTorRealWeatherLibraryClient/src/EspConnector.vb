@@ -31,6 +31,7 @@ End Enum
     ' Structures
 Protected Enum DataDefinition
     AircraftPosition
+    AircraftPositionData = AircraftPosition
 End Enum
 
 ''' <summary>
@@ -54,6 +55,16 @@ Protected Enum DataRequest
     RequestSimSate
     RequestServerVersion
     RequestCloudState
+    ' The names the connectors of each simulator version use.
+    AircraftPosition = RequestAircraftPosition
+    WeatherObservation = RequestWeatherObservation
+    Observation = RequestWeatherObservation
+    WeatherStationMetar = RequestWeatherObservation
+    WeatherRemoveStation = RequestRemoveWeatherStation
+    SimState = RequestSimSate
+    SimulatorState = RequestSimSate
+    ServerVersion = RequestServerVersion
+    WeatherRadar = RequestCloudState
 End Enum
 #End Region
 
@@ -188,6 +199,7 @@ Protected Sub QueryEvents()
                 Select Case vEventParts(0)
 
                     Case "SimEvent"
+                        Me.IsSimulatorClosed = True
                         Me.RaiseSimulatorClosed()
 
                     Case "MenuItem"

@@ -44,9 +44,9 @@ Public Sub New(pUseNetworkBridge As Boolean, Optional pNetworkBridgeHost As Stri
         If pSecondaryNetworkBridges IsNot Nothing Then
             For Each vBridge As String In pSecondaryNetworkBridges
                 vClient = NetworkBridgeClient.GetClient(vBridge.Split(":"c)(0), CInt(vBridge.Split(":"c)(1)), pNetworkBridgeTimeOut)
-                ' Duplicates are skipped only when GetClient returns an equal client for the
-                ' same host and port.
-                If Not Me.SecondaryNetworkBridgeClients.Contains(vClient) Then
+                ' Duplicates, and the primary bridge itself, are skipped only when GetClient
+                ' returns an equal client for the same host and port.
+                If vClient IsNot Me.PrimaryNetworkBridgeClient AndAlso Not Me.SecondaryNetworkBridgeClients.Contains(vClient) Then
                     Me.SecondaryNetworkBridgeClients.Add(vClient)
                 End If
             Next

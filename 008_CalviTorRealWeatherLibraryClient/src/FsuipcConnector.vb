@@ -178,18 +178,20 @@ Public Class FsuipcConnector
     End Function
 
     ''' <summary>
-    ''' Fsuipc_Close goes only to registered bridges. Registration flags stay True, so a later
-    ''' Open does not send Fsuipc_Open to them again.
+    ''' Fsuipc_Close goes only to registered bridges. Their registration flags are cleared first,
+    ''' so a later Open sends Fsuipc_Open to them again.
     ''' </summary>
     Public Sub Close()
         Try
             If Not Me.PrimaryNetworkBridgeClient Is Nothing Then
                 If Me.m_RegisteredNetworkBridgeClients(Me.PrimaryNetworkBridgeClient) Then
+                    Me.m_RegisteredNetworkBridgeClients(Me.PrimaryNetworkBridgeClient) = False
                     Me.PrimaryNetworkBridgeClient.Fsuipc_Close()
                 End If
 
                 For Each SNBCi As NetworkBridgeClient In Me.SecondaryNetworkBridgeClients
                     If Not Me.m_RegisteredNetworkBridgeClients(SNBCi) Then Continue For
+                    Me.m_RegisteredNetworkBridgeClients(SNBCi) = False
                     SNBCi.Fsuipc_Close()
                 Next
             Else

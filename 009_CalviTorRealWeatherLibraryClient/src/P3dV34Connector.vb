@@ -10,6 +10,10 @@ Imports System.Threading
 Public Class P3dV34Connector
     Inherits EspConnector
 
+    ' The bridge's simulator key and the separator after a station code in a report.
+    Private Const ESC_AUTO_DETECT_SIM As String = "auto"
+    Private Const CHR_SPACE As String = " "
+
     Private pFsConnection As SimConnect
     Private PFsMessagesForm As SimConnectWindow
 
@@ -390,7 +394,7 @@ Public Class P3dV34Connector
                     vSecondaryNetworkBridgeClient.Esp_CreateWeatherStation(pCode, pName, pLatitude, pLongitude, pElevation)
                 Next
             Else
-                FsConnection.WeatherCreateStation(EspConnector.DataRequest.WeatherCreateStation, pCode, pName, pLatitude, pLongitude, pElevation)
+                FsConnection.WeatherCreateStation(EspConnector.DataRequest.RequestCreateWeatherStation, pCode, pName, pLatitude, pLongitude, pElevation)
             End If
         Catch pException As System.Exception
             HandleException(pException, False)
@@ -503,7 +507,7 @@ Public Class P3dV34Connector
                     vSecondaryNetworkBridgeClient.Esp_DisplayText(pText, pSeconds)
                 Next
             Else
-                FsConnection.Text(SIMCONNECT_TEXT_TYPE.PRINT_WHITE, pSeconds, EspConnector.TextItems.Weather, pText)
+                FsConnection.Text(SIMCONNECT_TEXT_TYPE.PRINT_WHITE, pSeconds, EspConnector.TextItems.None, pText)
             End If
         Catch pException As System.Exception
             HandleException(pException, False)

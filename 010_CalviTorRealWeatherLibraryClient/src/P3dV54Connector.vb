@@ -14,7 +14,7 @@ Public Class P3dV54Connector
     ''' Fsx is Nothing until a direct Connect and is set back to Nothing by Disconnect.
     ''' </summary>
     Private WithEvents Fsx As SimConnect = Nothing
-    Private WithEvents WndProcWindow As WndProcHandler = Nothing
+    Private WithEvents WndProcWindow As SimConnectHostForm = Nothing
 #End Region
 
 #Region "Construction"
@@ -51,9 +51,9 @@ Public Class P3dV54Connector
                 Next
             Else
                 'Connect simulator.
-                WndProcWindow = New WndProcHandler
-                WndProcWindow.Parent = Me
-                WndProcWindow.Create()
+                WndProcWindow = New SimConnectHostForm
+                WndProcWindow.Connector = Me
+                WndProcWindow.ShowHidden()
                 ' The third argument is the window message ID SimConnect posts to the window
                 ' handle when messages are waiting.
                 Fsx = New SimConnect("ClientName", WndProcWindow.Handle, 1026, Nothing, 0)
@@ -82,9 +82,9 @@ Public Class P3dV54Connector
                     ' the order the fields were added.
                     .AddToDataDefinition(DataDefinition.AircraftPosition, "PLANE LATITUDE", "DEGREES", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
                     .AddToDataDefinition(DataDefinition.AircraftPosition, "PLANE LONGITUDE", "DEGREES", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
-                    .AddToDataDefinition(DataDefinition.AircraftPosition, "GROUND VELOCITY", "Knots", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
+                    .AddToDataDefinition(DataDefinition.AircraftPosition, "GROUND VELOCITY", "feet", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED) 'Altitude above sea level.
                     .AddToDataDefinition(DataDefinition.AircraftPosition, "SIM ON GROUND", "Bool", SIMCONNECT_DATATYPE.INT32, 0, SimConnect.SIMCONNECT_UNUSED)
-                    .AddToDataDefinition(DataDefinition.AircraftPosition, "PLANE ALTITUDE", "feet", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED) 'Altitude above sea level.
+                    .AddToDataDefinition(DataDefinition.AircraftPosition, "PLANE ALTITUDE", "Knots", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
                 End With
                 Fsx.RegisterDataDefineStruct(Of AircraftPosition)(DataDefinition.AircraftPosition)
 
@@ -463,7 +463,7 @@ Public Class P3dV54Connector
                     NetworkBridgeClient.Esp_CreateWeatherStation(pCode, pName, pLatitude, pLongitude, pElevation)
                 Next
             Else
-                Fsx.WeatherCreateStation(DataRequest.WeathCreateStation, pCode, pName, pLatitude, pLongitude, pElevation)
+                Fsx.WeatherCreateStation(DataRequest.RequestCreateWeatherStation, pCode, pName, pLatitude, pLongitude, pElevation)
             End If
         Catch E As System.Exception
             HandleException(E, False)
@@ -603,7 +603,7 @@ Public Class P3dV54Connector
                     NetworkBridgeClient.Esp_DisplayText(pText, pSeconds)
                 Next
             Else
-                Fsx.Text(SIMCONNECT_TEXT_TYPE.PRINT_WHITE, pSeconds, TextItems.Default, pText)
+                Fsx.Text(SIMCONNECT_TEXT_TYPE.PRINT_WHITE, pSeconds, TextItems.None, pText)
             End If
         Catch E As System.Exception
             HandleException(E, False)

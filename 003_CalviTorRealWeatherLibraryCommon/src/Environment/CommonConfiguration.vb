@@ -45,9 +45,9 @@ Namespace Environment
         ''' <returns>path of the data files.</returns>
         Public Shared ReadOnly Property DataPath As String
             Get
-                ' WorkingPath must end with a backslash, because folder names are appended
-                ' directly: "D:\App\" gives "D:\App\DataFiles\".
-                Return WorkingPath & "DataFiles\"
+                ' WorkingPath and the result have no trailing backslash: "D:\App" gives
+                ' "D:\App\DataFiles", and callers append "\" and the file name.
+                Return WorkingPath & "\DataFiles"
             End Get
         End Property
 
@@ -58,7 +58,7 @@ Namespace Environment
         ''' <returns>Path of the log files</returns>
         Public Shared ReadOnly Property LogPath As String
             Get
-                Return WorkingPath & "Logs\"
+                Return WorkingPath & "\Logs"
             End Get
         End Property
 
@@ -79,7 +79,7 @@ Namespace Environment
                 ' later calls see the empty or partial dictionary and do not retry.
                 If _dictionary Is Nothing Then
                     _dictionary = New Dictionary(Of String, String)
-                    LoadLocalizationDictionary(DataPath & "Localization.xml")
+                    LoadLocalizationDictionary(DataPath & "\Localization.xml")
                 End If
 
                 Return _dictionary
@@ -177,11 +177,15 @@ Namespace Environment
 
         ''' <summary>
         ''' Each "%key%" is replaced by its translation, and an unknown key throws a
-        ''' KeyNotFoundException. Text after an unmatched '%' is dropped. Parameter placeholders
-        ''' must come from translations, because a literal "%0%" in pText would be looked up as key
-        ''' "0". For example, "%Hi%" translated as "Hello %0%" with parameters {"Sam"} gives "Hello
-        ''' Sam".
+        ''' KeyNotFoundException. Text after an unmatched '%' is dropped. Parameters replace "{0}",
+        ''' "{1}"... and "%0%"... placeholders; "%0%" must come from translations, because a literal
+        ''' "%0%" in pText would be looked up as key "0". For example, "%Hi%" translated as "Hello %0%"
+        ''' with parameters {"Sam"} gives "Hello Sam".
         ''' </summary>
+        Public Shared Function Localize(pText As String, ParamArray pParameters() As String) As String
+            Return Localize(pText, CType(pParameters, IEnumerable(Of String)))
+        End Function
+
         Public Shared Function Localize(pText As String, Optional ByVal pParameters As IEnumerable(Of String) = Nothing) As String
 
             Dim sb As New StringBuilder
@@ -211,7 +215,7 @@ Namespace Environment
             If Not (pParameters Is Nothing) Then
 
                 For i As Integer = 0 To pParameters.Count - 1
-                    result = result.Replace("%" & i.ToString() & "%", pParameters(i))
+                    result = result.Replace("%" & i.ToString() & "%", pParameters(i)).Replace("{" & i.ToString() & "}", pParameters(i))
                 Next
 
             End If
@@ -231,7 +235,7 @@ Namespace Environment
 
             Dim eventLogDocument = New XmlDocument()
             Dim eventLogElement As XmlElement = Nothing
-            Dim eventLogFullPath As String = LogPath & "EventLog.xml"
+            Dim eventLogFullPath As String = LogPath & "\EventLog.xml"
             Dim eventCounter As Integer = 0
             Dim inner As Exception = pException
 
@@ -290,7 +294,7 @@ Namespace Environment
 
             Dim eventLogDocument = New XmlDocument()
             Dim eventLogElement As XmlElement = Nothing
-            Dim eventLogFullPath As String = LogPath & "EventLog.xml"
+            Dim eventLogFullPath As String = LogPath & "\EventLog.xml"
             Dim eventCounter As Integer = 0
             Dim inner As Exception = pException
 
@@ -333,7 +337,7 @@ Namespace Environment
 
             Dim eventLogDocument = New XmlDocument
             Dim eventLogElement As XmlElement = Nothing
-            Dim eventLogFullPath As String = LogPath & "EventLog.xml"
+            Dim eventLogFullPath As String = LogPath & "\EventLog.xml"
 
             Try
                 LogLock.EnterWriteLock()
@@ -365,7 +369,7 @@ Namespace Environment
 
             Dim eventLogDocument = New XmlDocument()
             Dim eventLogElement As XmlElement = Nothing
-            Dim eventLogFullPath As String = LogPath & "EventLog.xml"
+            Dim eventLogFullPath As String = LogPath & "\EventLog.xml"
 
             Try
                 LogLock.EnterWriteLock()

@@ -128,6 +128,7 @@ Public Class GeographicalSupporter
     lNewLatitude = GetDegree(lDistance)
     lNewLongitude = GetDegree(-1 * lLongitudeRadian)
     If lNewLongitude > 180 Then lNewLongitude -= 360
+    If lNewLongitude < -180 Then lNewLongitude += 360
 
     Return New Data.Location(lNewLatitude, lNewLongitude)
   End Function

@@ -24,9 +24,9 @@ Namespace Supporters
         Public Shared Function GetWeatherListing() As String
             Dim _WebApiClient As WebApiClient = GetWebApiClient()
             Dim _Listing As String = String.Empty
-            ' The listing arrives packed and is turned into text by DecryptToText. An exception
+            ' The listing arrives packed and is turned into text by UnpackToString. An exception
             ' from the service goes to the caller.
-            _Listing = DecryptToText(_WebApiClient.GetListing())
+            _Listing = UnpackToString(_WebApiClient.GetListing())
             _WebApiClient.Close()
             Return _Listing
         End Function
@@ -37,7 +37,7 @@ Namespace Supporters
             Dim _WebApiClient As WebApiClient = GetWebApiClient()
             Dim _DownloadRequestId As String = String.Empty
             ' The returned request id is the key for GetDownloadLength and GetDownloadPortion.
-            _DownloadRequestId = DecryptToText(_WebApiClient.InitiateDownload(PackGuid(pProductDerivateId), Pack(pSerialKey), Pack(pHardwareId), Pack(pFileName)))
+            _DownloadRequestId = UnpackToString(_WebApiClient.InitiateDownload(PackToBytes_Guid(pProductDerivateId), Pack(pSerialKey), Pack(pHardwareId), Pack(pFileName)))
             _WebApiClient.Close()
             Return _DownloadRequestId
         End Function
@@ -45,7 +45,7 @@ Namespace Supporters
         Public Shared Function GetDownloadLength(ByVal pRequestId As String) As Integer
             Dim _WebApiClient As WebApiClient = GetWebApiClient()
             Dim _Length As String = String.Empty
-            _Length = DecryptToText(_WebApiClient.GetDownloadSize(Pack(pRequestId)))
+            _Length = UnpackToString(_WebApiClient.GetDownloadSize(Pack(pRequestId)))
             _WebApiClient.Close()
             ' CInt throws if the decrypted text is not a number. The length is an Integer, so it
             ' can be at most Int32.MaxValue bytes.
@@ -57,8 +57,8 @@ Namespace Supporters
             Dim _WebApiClient As WebApiClient = GetWebApiClient()
             Dim _DownloadedPortion() As Byte
             ' Unlike the other calls, the portion bytes are returned as received. The close flag
-            ' is sent through CreateRandomPadding rather than as a plain value.
-            _DownloadedPortion = _WebApiClient.GetDownloadPortion(Pack(pRequestId), pOffset, pLength, CreateRandomPadding(pCloseRequest))
+            ' is sent through PackToBytes_Boolean rather than as a plain value.
+            _DownloadedPortion = _WebApiClient.GetDownloadPortion(Pack(pRequestId), pOffset, pLength, PackToBytes_Boolean(pCloseRequest))
             _WebApiClient.Close()
             Return _DownloadedPortion
         End Function

@@ -64,7 +64,7 @@ Namespace Supporters
             ' With equal padding the length is always odd, so (Length - 1) / 2 is exact. For
             ' example, 30 characters on each side gives length 61 and middle index 30.
             Select Case pvalueCompare.Substring((pvalueCompare.Length - 1) / 2, 1)
-                Case "1"
+                Case "T"
                     Return True
                 Case Else
                     Return False

@@ -89,12 +89,11 @@ Namespace Forms
         IsUpdateInstallation = True
         LanguageKey = My.Application.CommandLineArgs.Item(0)
         Select Case LanguageKey
-          ' "fr" uses the English change log; any other key than these three leaves ChangeLogKey
-          ' empty.
-          Case "en", "fr"
-            ChangeLogKey = "en"
+          ' Only German has its own change log; "fr" and any other key use the English one.
           Case "de"
             ChangeLogKey = "de"
+          Case Else
+            ChangeLogKey = "en"
         End Select
 
         ' Load the dictionaries for feedback messages.

@@ -57,11 +57,11 @@ Public Class SplashForm
         CommonConfiguration.RegisterThread("ISS")
         WeatherCollection.RegisterCallback(AddressOf ClientConfiguration.WeatherCollectionLoadedCallback)
 
-        ' Set the working path.
+        ' Set the working path. Windows gives the folder as "file:\C:\...", Mono as "file:/...".
         CommonConfiguration.WorkingPath =
             Path.GetDirectoryName(
                 Assembly.GetExecutingAssembly().CodeBase).Replace(
-                "file:\", [String].Empty)
+                "file:\", [String].Empty).Replace("file:", [String].Empty)
         ' Relative paths used after this point resolve against the executable's folder, not the
         ' launch folder.
         Directory.SetCurrentDirectory(CommonConfiguration.WorkingPath)

@@ -249,11 +249,18 @@ Namespace Engines
                 .Add(48000, "")
                 .Add(64000, "")
                 .Add(80000, "")
-                ' The limit is in kilometers. It is appended after 80000 and so becomes the last
-                ' key, which GetExtendedMetarString uses for the layers above 14000 m. A limit of
-                ' 80 adds nothing, because that step already exists.
-                If EspEngineConfiguration.LimitMaximumVisibility AndAlso EspEngineConfiguration.MaximumVisibilityLimit <> 80 Then
-                    .Add(EspEngineConfiguration.MaximumVisibilityLimit * 1000, EspEngineConfiguration.MaximumVisibilityLimit.ToString & "")
+                ' The limit is in kilometers. The steps above it are dropped and the limit becomes
+                ' the last key, which GetExtendedMetarString uses for the layers above 14000 m; the
+                ' keys stay ascending. A limit that is a step already keeps that step.
+                If EspEngineConfiguration.LimitMaximumVisibility Then
+                    Dim lSteps As List(Of KeyValuePair(Of Integer, String)) = .Where(Function(qStep) qStep.Key <= EspEngineConfiguration.MaximumVisibilityLimit * 1000).ToList
+                    .Clear()
+                    For Each lStep As KeyValuePair(Of Integer, String) In lSteps
+                        .Add(lStep.Key, lStep.Value)
+                    Next
+                    If Not .ContainsKey(EspEngineConfiguration.MaximumVisibilityLimit * 1000) Then
+                        .Add(EspEngineConfiguration.MaximumVisibilityLimit * 1000, EspEngineConfiguration.MaximumVisibilityLimit.ToString & "")
+                    End If
                 End If
             End With
 

@@ -85,7 +85,7 @@ Namespace Engines
             Dim onGroundDuration As Integer = -1
             Dim setWeatherAfterOnGround As Boolean = False
             Dim balloonMode As Byte = 0
-            Dim addedDistance As Byte = 0
+            Dim simulationRate As Byte = 0
 
             Try
                 '.nRegister Fs9 data logging thread
@@ -188,14 +188,14 @@ Namespace Engines
                         NotifyStoppedThread(0)
 
                         '.nNotify exit
-                        CommonConfiguration.LogInformation("{0} Stopped", EngineName)
+                        CommonConfiguration.LogInformation(String.Format("{0} Stopped", EngineName), EngineName)
                         Exit Do
                     End If
 
                     '.nProcess new weather to simulator
                     SyncLock WeatherCollection
                         '.nGet lowest altitude on runway
-                        transferAtPosition = GetAircraftPosition(onGroundActive, onGroundTime, addedDistance)
+                        transferAtPosition = GetAircraftPosition(onGroundActive, onGroundTime, simulationRate)
 
                         '.nCheck if simulator has been shutdown
                         If transferAtPosition Is Nothing Then
@@ -206,9 +206,9 @@ Namespace Engines
                             Return
                         End If
 
-                        ' The doubled value multiplies RefreshStationDistance in the refresh tests
-                        ' below.
-                        balloonMode = 2 * addedDistance
+                        ' A complete reload takes twice RefreshStationDistance, as in
+                        ' EspWeatherEngine; the simulation rate does not change it.
+                        balloonMode = 2
 
                         '.nCalculate move distance
                         If lastTransferAtPosition Is Nothing = False Then
@@ -234,12 +234,12 @@ Namespace Engines
 
                             '.nNotify initial loading
                             If IsInitialLoadingCompleted = False Then
-                                CommonConfiguration.LogInformation("{0} - Loading initial set", EngineName)
+                                CommonConfiguration.LogInformation(String.Format("{0} - Loading initial set", EngineName), EngineName)
                             End If
 
                             '.nCheck if on Ground even with on ground setting true
                             If OperationMode = EngineOperationMode.DynamicDownload AndAlso EngineConfiguration.UpdateWeatherOnGround AndAlso onGroundDuration >= 600000 Then
-                                CommonConfiguration.LogInformation("{0} - Aircraft on ground for more than an hour, only Visibility will be updated", EngineName)
+                                CommonConfiguration.LogInformation(String.Format("{0} - Aircraft on ground for more than an hour, only Visibility will be updated", EngineName), EngineName)
 
                                 '.nAdjust situations to avoid jumps in weather currently being applied
                                 setWeatherAfterOnGround = AreSetSituationsCurrent()
@@ -247,7 +247,7 @@ Namespace Engines
 
                             '.nCheck if too far from current station
                             If transferDistance >= (Fs9EngineConfiguration.RefreshStationDistance * balloonMode) Then
-                                CommonConfiguration.LogInformation("{0} - Complete the set as too far from last situation", EngineName)
+                                CommonConfiguration.LogInformation(String.Format("{0} - Complete the set as too far from last situation", EngineName), EngineName)
                             End If
 
                             '.nCheck if it didn't adjust situations
@@ -261,7 +261,7 @@ Namespace Engines
                                 '.nGet current situations near the new spot
                                 intermediateCurrentSituations = WeatherCollection.GetNearestCurrentSituations(transferAtPosition, 0, Fs9EngineConfiguration.SetWeatherRadius)
 
-                                CommonConfiguration.LogInformation("{0} - Adjusting Situations", EngineName)
+                                CommonConfiguration.LogInformation(String.Format("{0} - Adjusting Situations", EngineName), EngineName)
 
                                 '.nSet attributes for new situation
                                 For Each intermediateCurrentSituation As WeatherSituation In intermediateCurrentSituations
@@ -298,7 +298,7 @@ sendWeatherCode_1:
                                 End SyncLock
 
                                 '.nNotify initial set completed
-                                CommonConfiguration.LogInformation("{0} - Completed Adjusting Situations", EngineName)
+                                CommonConfiguration.LogInformation(String.Format("{0} - Completed Adjusting Situations", EngineName), EngineName)
 
                                 '.nSet operation mode
                                 IsInitialLoadingCompleted = True
@@ -330,7 +330,7 @@ sendWeatherCode_1:
 
                                 '.nCheck if it didn't adjust situations
                                 If setWeatherAfterOnGround = False Then
-                                    CommonConfiguration.LogInformation("{0} - Adjusting Situations", EngineName)
+                                    CommonConfiguration.LogInformation(String.Format("{0} - Adjusting Situations", EngineName), EngineName)
 
                                     '.nGet current situations near the new spot
                                     intermediateCurrentSituations = New List(Of WeatherSituation)()
@@ -402,7 +402,7 @@ sendWeatherCode_2:
                                     '.nStore last date when download weather
                                     lastTransferAtPosition = transferAtPosition
 
-                                    CommonConfiguration.LogInformation("{0} - Completed Adjusting Situations", EngineName)
+                                    CommonConfiguration.LogInformation(String.Format("{0} - Completed Adjusting Situations", EngineName), EngineName)
                                 End If
 
                                 '.nReset timing counters
@@ -412,7 +412,7 @@ sendWeatherCode_2:
                         End If
 
                         '.nGet onground status.
-                        GetAircraftPosition(onGroundActive, onGroundTime, addedDistance)
+                        GetAircraftPosition(onGroundActive, onGroundTime, simulationRate)
 
                         '.nCheck if state changed
                         If lastInBalloon <> onGroundActive Then
@@ -439,7 +439,7 @@ sendWeatherCode_2:
                     End SyncLock
                 Loop
             Catch ex As FsConnector.ConnectionException
-                CommonConfiguration.LogInformation("{0} Connection Error", EngineName)
+                CommonConfiguration.LogInformation(String.Format("{0} Connection Error", EngineName), EngineName)
 
                 ' Connection failures are flagged separately from other engine errors, which keep
                 ' their message in ExceptionMessage.
@@ -450,7 +450,7 @@ sendWeatherCode_2:
             Catch ex As Exception
                 ' The nested Try makes sure NotifyStoppedThread(0) runs even if logging fails.
                 Try
-                    CommonConfiguration.LogError("{0} Engine Error", ex, EngineName)
+                    CommonConfiguration.LogError(String.Format("{0} Engine Error", EngineName), ex, EngineName)
 
                     '.nSave exception
                     ExceptionMessage = ex.Message
@@ -469,7 +469,7 @@ sendWeatherCode_2:
         ''' cannot use it meanwhile.
         ''' </summary>
         Private Sub ResetAi()
-            CommonConfiguration.LogInformation("{0} - Forcing Aircraft Reset", EngineName)
+            CommonConfiguration.LogInformation(String.Format("{0} - Forcing Aircraft Reset", EngineName), EngineName)
             With FsuipcConnector
                 .Lock()
                 .WriteInteger(12564, 0)
@@ -487,7 +487,7 @@ sendWeatherCode_2:
                 .Unlock()
             End With
 
-            CommonConfiguration.LogInformation("{0} - Completed Aircraft Reset", EngineName)
+            CommonConfiguration.LogInformation(String.Format("{0} - Completed Aircraft Reset", EngineName), EngineName)
         End Sub
 
         ''' <summary>
@@ -524,7 +524,7 @@ sendWeatherCode_2:
                 CommonConfiguration.RegisterThread("Fs9 - Visibility")
 
                 '.nNotify
-                CommonConfiguration.LogInformation("{0} - Visibility Engine Started", EngineName)
+                CommonConfiguration.LogInformation(String.Format("{0} - Visibility Engine Started", EngineName), EngineName)
 
                 If Fs9EngineConfiguration.LimitMaximumVisibility = False Then
                     '.nChange limit
@@ -540,12 +540,12 @@ sendWeatherCode_2:
                 '.nMain engine loop
                 Do
                     '.nSleep until next test
-                    Threading.Thread.Sleep(CType(FsuipcEngineConfiguration.WindControlLoopDelay, Integer))
+                    Threading.Thread.Sleep(CType(FsuipcEngineConfiguration.VisibilityControlLoopDelay, Integer))
 
                     ' Closes the connector only if this thread is the one that reopens it.
                     If IsThreadRequestedToStop(ThreadType.VisibilityControlThread) = True Then
                         '.nNotify
-                        CommonConfiguration.LogInformation("{0} - Visibility Engine Stopped", EngineName)
+                        CommonConfiguration.LogInformation(String.Format("{0} - Visibility Engine Stopped", EngineName), EngineName)
 
                         If reopenFsuipc = True AndAlso FsuipcConnector.IsOpen = True Then
                             '.nClose connection
@@ -568,7 +568,7 @@ sendWeatherCode_2:
 
                     If reopenFsuipc = True AndAlso FsuipcConnector.IsOpen = False Then
                         '.nNotify
-                        CommonConfiguration.LogInformation("{0} - Visibility Engine Reopening FSUIPC", EngineName)
+                        CommonConfiguration.LogInformation(String.Format("{0} - Visibility Engine Reopening FSUIPC", EngineName), EngineName)
 
                         FsuipcConnector.Open(SimulatorKey, FsuipcEngineConfiguration.ProcessTimeOut, False)
                     End If
@@ -694,7 +694,7 @@ sendWeatherCode_2:
                 Loop
             Catch ex As Exception
                 ' Any error ends this thread after notifying, leaving the main engine running.
-                CommonConfiguration.LogError("{0} Visibility Engine Error", ex, EngineName)
+                CommonConfiguration.LogError(String.Format("{0} Visibility Engine Error", EngineName), ex, EngineName)
 
                 '.nNotify stopped thread
                 NotifyStoppedThread(ThreadType.VisibilityControlThread)

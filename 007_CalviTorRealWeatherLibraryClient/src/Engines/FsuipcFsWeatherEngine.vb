@@ -156,7 +156,7 @@ Namespace Engines
         CommonConfiguration.RegisterThread("FSUIPC-WindControl")
 
         ' Report.
-        CommonConfiguration.LogInformation("{0}: Performing Wind Control. Standby.", EngineName)
+        CommonConfiguration.LogInformation(String.Format("{0}: Performing Wind Control. Standby.", EngineName), EngineName)
 
         ' Start Thread's Life cycle
         Do
@@ -166,7 +166,7 @@ Namespace Engines
 
           ' Check if stopping is required
           If Me.IsThreadRequestedToStop(ThreadType.WindControlThread) Then
-            CommonConfiguration.LogInformation("{0}: Stop requested.", EngineName)
+            CommonConfiguration.LogInformation(String.Format("{0}: Stop requested.", EngineName), EngineName)
             Me.NotifyStoppedThread(ThreadType.WindControlThread)
             Exit Sub
           End If
@@ -176,14 +176,14 @@ Namespace Engines
             ' controlGapTimeWritten records whether control is active, so each switch between
             ' paused and active is logged once.
             If controlGapTimeWritten = True Then
-              CommonConfiguration.LogInformation("{0}: Control has been interrupted until all initial data was loaded and initialized.", EngineName)
+              CommonConfiguration.LogInformation(String.Format("{0}: Control has been interrupted until all initial data was loaded and initialized.", EngineName), EngineName)
               controlGapTimeWritten = False
             End If
           Else
 
             ' Check if kickoff process is required (first time after control has been re-enabled the current inactivity phase is finished)
             If controlGapTimeWritten = False Then
-              CommonConfiguration.LogInformation("{0}: Control has been re-enabled.", EngineName)
+              CommonConfiguration.LogInformation(String.Format("{0}: Control has been re-enabled.", EngineName), EngineName)
             End If
             controlGapTimeWritten = True
 
@@ -546,7 +546,7 @@ _NaturalWind:
       Catch ex As Exception
         ' Any exception ends the wind control. The thread is reported as stopped and is not
         ' restarted here.
-        CommonConfiguration.LogError("{0}: Error on Wind Control Process.", ex, Me.EngineName)
+        CommonConfiguration.LogError(String.Format("{0}: Error on Wind Control Process.", Me.EngineName), ex, Me.EngineName)
         Me.NotifyStoppedThread(ThreadType.WindControlThread)
       End Try
 
@@ -568,61 +568,61 @@ _NaturalWind:
     ''' </returns>
     Protected Function GetFsuipcConnectorWeatherString(ByVal pSituation As WeatherSituation) As String
 
-      ' Fields are separated by "||", and the three sections (station and surface values, cloud
-      ' layers, wind and temperature layers) by "|||". Each field's position comes from the order
-      ' of the Append calls. ToString formats numbers with the current culture.
+      ' Fields are separated by ";", layers by "~", and the three sections (station and surface
+      ' values, cloud layers, wind and temperature layers) by "|", as FsuipcConnector.SetWeather
+      ' splits them. Each field's position comes from the order of the Append calls.
       Dim _weatherString As New StringBuilder
       Dim _separator As String = ""
 
       _weatherString.Append(pSituation.Station.Fs9Code)
-      _weatherString.Append("||" & pSituation.Station.Elevation.ToString)
-      _weatherString.Append("||" & pSituation.Station.ElevationFeet.ToString)
+      _weatherString.Append(";" & pSituation.Station.Elevation.ToString)
+      _weatherString.Append(";" & pSituation.Station.ElevationFeet.ToString)
 
       ' Start transferring weather situation values
-      _weatherString.Append("||" & pSituation.WindDirection.ToString)
-      _weatherString.Append("||" & pSituation.WindSpeed.ToString)
-      _weatherString.Append("||" & pSituation.WindHasGusts.ToString)
-      _weatherString.Append("||" & pSituation.WindGustSpeed.ToString)
-      _weatherString.Append("||" & pSituation.WindHasVariableDirection.ToString)
-      _weatherString.Append("||" & pSituation.WindVariableDirectionFrom.ToString)
-      _weatherString.Append("||" & pSituation.WindVariableDirectionTo.ToString)
-      _weatherString.Append("||" & pSituation.Visibility.ToString)
-      _weatherString.Append("||" & pSituation.Pressure.ToString)
-      _weatherString.Append("||" & pSituation.Temperature.ToString)
-      _weatherString.Append("||" & pSituation.DewPoint.ToString)
+      _weatherString.Append(";" & pSituation.WindDirection.ToString)
+      _weatherString.Append(";" & pSituation.WindSpeed.ToString)
+      _weatherString.Append(";" & pSituation.WindHasGusts.ToString)
+      _weatherString.Append(";" & pSituation.WindGustSpeed.ToString)
+      _weatherString.Append(";" & pSituation.WindHasVariableDirection.ToString)
+      _weatherString.Append(";" & pSituation.WindVariableDirectionFrom.ToString)
+      _weatherString.Append(";" & pSituation.WindVariableDirectionTo.ToString)
+      _weatherString.Append(";" & pSituation.Visibility.ToString)
+      _weatherString.Append(";" & pSituation.Pressure.ToString)
+      _weatherString.Append(";" & pSituation.Temperature.ToString)
+      _weatherString.Append(";" & pSituation.DewPoint.ToString)
       ' Enum values are sent as their numeric byte value; Convert.ToByte throws for values above
       ' 255.
-      _weatherString.Append("||" & Convert.ToByte(pSituation.WindTurbulenceStrength).ToString)
-      _weatherString.Append("||" & Convert.ToByte(pSituation.PrecipitationType).ToString)
-      _weatherString.Append("||" & Convert.ToByte(pSituation.PrecipitationStrength).ToString)
+      _weatherString.Append(";" & Convert.ToByte(pSituation.WindTurbulenceStrength).ToString)
+      _weatherString.Append(";" & Convert.ToByte(pSituation.PrecipitationType).ToString)
+      _weatherString.Append(";" & Convert.ToByte(pSituation.PrecipitationStrength).ToString)
 
       ' Process Cloud Layers
       _separator = ""
-      _weatherString.Append("|||")
-      ' Each cloud layer adds seven fields, with "||" between layers, so two layers give "|||"
-      ' followed by fourteen fields. With no layers, the section is just "|||".
+      _weatherString.Append("|")
+      ' Each cloud layer adds seven fields, with "~" between layers. With no layers, the section
+      ' is empty.
       For Each _layer As CloudLayer In pSituation.SortedCloudLayers
         _weatherString.Append(_separator & Convert.ToByte(_layer.CloudType).ToString)
-        _weatherString.Append("||" & _layer.CloudBase.ToString)
-        _weatherString.Append("||" & getLegacyFSUipcCloudCoverage(pSituation, _layer).ToString)
-        _weatherString.Append("||" & Convert.ToByte(_layer.CloudCoverage).ToString)
-        _weatherString.Append("||" & _layer.DetailedCloudCoverage.ToString)
-        _weatherString.Append("||" & Convert.ToByte(_layer.TurbulenceStrength).ToString)
-        _weatherString.Append("||" & Convert.ToByte(_layer.IcingStrength).ToString)
-        _separator = "||"
+        _weatherString.Append(";" & _layer.CloudBase.ToString)
+        _weatherString.Append(";" & getLegacyFSUipcCloudCoverage(pSituation, _layer).ToString)
+        _weatherString.Append(";" & Convert.ToByte(_layer.CloudCoverage).ToString)
+        _weatherString.Append(";" & _layer.DetailedCloudCoverage.ToString)
+        _weatherString.Append(";" & Convert.ToByte(_layer.TurbulenceStrength).ToString)
+        _weatherString.Append(";" & Convert.ToByte(_layer.IcingStrength).ToString)
+        _separator = "~"
       Next
 
       ' Process Wind/Temperature entries.
       _separator = ""
-      _weatherString.Append("|||")
+      _weatherString.Append("|")
       ' Each wind and temperature layer adds five fields, joined the same way.
       For Each _layer As WindTemperatureLayer In pSituation.WindTemperatureLayers
         _weatherString.Append(_separator & _layer.Altitude.ToString)
-        _weatherString.Append("||" & _layer.Temperature.ToString)
-        _weatherString.Append("||" & _layer.WindDirection.ToString)
-        _weatherString.Append("||" & _layer.WindSpeed.ToString)
-        _weatherString.Append("||" & Convert.ToByte(_layer.TurbulenceStrength).ToString)
-        _separator = "||"
+        _weatherString.Append(";" & _layer.Temperature.ToString)
+        _weatherString.Append(";" & _layer.WindDirection.ToString)
+        _weatherString.Append(";" & _layer.WindSpeed.ToString)
+        _weatherString.Append(";" & Convert.ToByte(_layer.TurbulenceStrength).ToString)
+        _separator = "~"
       Next
 
       Return _weatherString.ToString

@@ -8,7 +8,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute(Name:="SetPaymentDataRequestBody", [Namespace]:="http://weatherservice.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="SetPaymentDataRequestBody", [Namespace]:="http://weatherdata.example/")>  _
     Public Class SetPaymentDataRequestBody
         
         ''' <summary>
@@ -69,7 +69,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute(Name:="ActivateSerialKeyRequestBody", [Namespace]:="http://weatherservice.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="ActivateSerialKeyRequestBody", [Namespace]:="http://weatherdata.example/")>  _
     Public Class ActivateSerialKeyRequestBody
         
         ''' <summary>
@@ -103,7 +103,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute(Name:="RemoveActivationsRequestBody", [Namespace]:="http://weatherservice.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="RemoveActivationsRequestBody", [Namespace]:="http://weatherdata.example/")>  _
     Public Class RemoveActivationsRequestBody
         
         <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0, IsRequired:=false)>  _
@@ -126,7 +126,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute(Name:="IsSerialKeyActivatedRequestBody", [Namespace]:="http://weatherservice.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="IsSerialKeyActivatedRequestBody", [Namespace]:="http://weatherdata.example/")>  _
     Public Class IsSerialKeyActivatedRequestBody
         
         <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0, IsRequired:=false)>  _
@@ -157,7 +157,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute(Name:="GetSerialKeyStatusRequestBody", [Namespace]:="http://weatherservice.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="GetSerialKeyStatusRequestBody", [Namespace]:="http://weatherdata.example/")>  _
     Public Class GetSerialKeyStatusRequestBody
         
         <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0, IsRequired:=false)>  _

@@ -12,7 +12,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://webshop.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherdata.example/")>  _
     Public Class GetProductPropertyRequestBody
         
         ''' <summary>
@@ -52,7 +52,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://webshop.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherdata.example/")>  _
     Public Class GetRemainingEvaluationActionsRequestBody
         
         <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
@@ -75,7 +75,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://webshop.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherdata.example/")>  _
     Public Class RegisterEvaluationActionRequestBody
         
         <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
@@ -98,7 +98,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://webshop.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherdata.example/")>  _
     Public Class CreateOrderRequestBody
         
         ''' <summary>
@@ -176,7 +176,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://webshop.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherdata.example/")>  _
     Public Class AddOrderPositionRequestBody
         
         <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
@@ -211,7 +211,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://webshop.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherdata.example/")>  _
     Public Class IsPaymentMethodAllowedRequestBody
         
         <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _
@@ -238,7 +238,7 @@ Namespace WebApi
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced),  _
-     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://webshop.example/")>  _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherdata.example/")>  _
     Public Class ApplyCouponCodeRequestBody
         
         <System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue:=false, Order:=0)>  _

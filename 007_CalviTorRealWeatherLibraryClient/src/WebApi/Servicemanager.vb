@@ -4,7 +4,7 @@ Namespace WebApi
 
     <System.Diagnostics.DebuggerStepThroughAttribute(), _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"), _
-     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherservice.example/"), _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherdata.example/"), _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
    Partial Public Class GetUserDataRequestBody
 
@@ -36,7 +36,7 @@ Namespace WebApi
 
     <System.Diagnostics.DebuggerStepThroughAttribute(), _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"), _
-     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherservice.example/"), _
+     System.Runtime.Serialization.DataContractAttribute([Namespace]:="http://weatherdata.example/"), _
      System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)> _
    Partial Public Class ValidateLoginRequestBody
 

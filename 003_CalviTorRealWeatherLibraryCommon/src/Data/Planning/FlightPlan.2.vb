@@ -658,7 +658,7 @@ Public Class FlightPlan
             lMinutesPerPoint = 0
 
             ' Starting point for the one-mile sampling of this leg.
-            lCurrentLocation = New Location(lLastWaypoint.Latitude, lWaypoint.Longitude)
+            lCurrentLocation = New Location(lLastWaypoint.Latitude, lLastWaypoint.Longitude)
 
             lPointsOnCruiseLevel = CalculateProfileCalculations(lLastWaypoint.Altitude, lWaypoint.Altitude, lLastWaypoint.DistanceToNext, pProfile)
 
@@ -1318,9 +1318,9 @@ Public Class FlightPlan
 
             With lWp
                 .Name = lTemp
-                .Latitude = CSng(lSplits2(1).Replace(".", ","))
+                .Latitude = Convert.ToSingle(lSplits2(1), Globalization.CultureInfo.InvariantCulture)
                 If lSplits2(0).ToLower = "s" Then .Latitude = .Latitude * -1
-                .Longitude = CSng(lSplits2(3).Replace(".", ","))
+                .Longitude = Convert.ToSingle(lSplits2(3), Globalization.CultureInfo.InvariantCulture)
                 If lSplits2(2).ToLower = "w" Then .Longitude = .Longitude * -1
                 ' Only the first and last records take an altitude from the file.
                 If lCounter = 1 OrElse lCounter = lNum Then

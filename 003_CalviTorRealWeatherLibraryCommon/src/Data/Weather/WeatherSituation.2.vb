@@ -445,7 +445,6 @@ Namespace Data.Weather
                     vElement.AppendChild(vSubElement)
                 End If
                 If Me.TurbulenceEffect IsNot Nothing Then
-                    ' ParseSituation reads this child back only if its element is named te.
                     vElement.AppendChild(Me.TurbulenceEffect.ToXml(pDocument))
                 End If
                 .SetAttribute("temp", Me.Temperature.ToString)
@@ -474,6 +473,13 @@ Namespace Data.Weather
             Else
                 Return Integer.MaxValue
             End If
+        End Function
+
+        ''' <summary>
+        ''' The METAR-style line shown as the title of the high-altitude weather (see BuildReport).
+        ''' </summary>
+        Public Function HighAltitudeWeatherTitle(ByVal pTime As Date, ByVal pMinimalHeader As Boolean, ByVal pExpanded As Boolean, ByVal pAddElevation As Boolean) As String
+            Return Me.BuildReport(pTime, pMinimalHeader, pExpanded, pAddElevation)
         End Function
 
         ''' <summary>
@@ -506,7 +512,7 @@ Namespace Data.Weather
                 vString.Append("G")
                 vString.Append(Me.WindGustSpeed.ToString("00"))
             End If
-            vString.Append("KT")
+            vString.Append("KT ")
             If Me.WindHasVariableDirection = True Then
                 vString.Append(Me.WindVariableDirectionFrom.ToString("000"))
                 vString.Append("V")
@@ -517,9 +523,9 @@ Namespace Data.Weather
                 If pExpanded = True Then
                     ' Visibility / 1000 is a Double and "00" rounds it, so 10000 gives 10KM and
                     ' 15600 gives 16KM.
-                    vString.Append((Me.Visibility / 1000).ToString("00") + "KM")
+                    vString.Append((Me.Visibility / 1000).ToString("00") + "KM ")
                 Else
-                    vString.Append("9999")
+                    vString.Append("9999 ")
                 End If
             Else
                 vString.Append(Me.Visibility.ToString("0000"))
@@ -650,8 +656,8 @@ Namespace Data.Weather
             vString.Append(Math.Abs(Me.DewPoint).ToString("00"))
             vString.Append(Space(1))
 
-            vString.Append("A")
-            ' Pressure is written as stored, padded to four digits, so 1013 gives A1013.
+            vString.Append("Q")
+            ' Pressure is written as stored (hPa), padded to four digits, so 1013 gives Q1013.
             vString.Append(Me.Pressure.ToString("0000"))
 
             Return vString.ToString()
@@ -719,7 +725,7 @@ Namespace Data.Weather
             ' Dictionary.Add throws ArgumentException if a layer shares an altitude with the
             ' station or with another layer.
             Dim vLayers As New Dictionary(Of Integer, WindTemperatureLayer) From {
-                {Station.Elevation, New WindTemperatureLayer(0, Me.Temperature, Me.WindDirection, CByte(IIf(Me.WindSpeed < 0, 0, Me.WindSpeed)), PhenomenonStrength.None)}
+                {Station.Elevation, New WindTemperatureLayer(Station.Elevation, Me.Temperature, Me.WindDirection, CByte(IIf(Me.WindSpeed < 0, 0, Me.WindSpeed)), PhenomenonStrength.None)}
             }
 
             ' Pairs are read back later in insertion order. That order is sorted by altitude only
@@ -870,12 +876,12 @@ Namespace Data.Weather
             End Set
         End Property
 
-        Public Function GetDistance(ByVal pLocation As ILocation) As Single Implements ILocation.GetDistance
+        Public Function GetDistance(ByVal pLocation As ILocation) As Single
             ' Passes Me, so the station's coordinates are used.
             Return GeographicalSupporter.GetDistance(Me, pLocation)
         End Function
 
-        Public Function GetCourse(ByVal pLocation As ILocation) As Single Implements ILocation.GetCourse
+        Public Function GetCourse(ByVal pLocation As ILocation) As Single
             Return GeographicalSupporter.GetCourse(Me, pLocation)
         End Function
 

@@ -9,9 +9,9 @@ Namespace Data.Weather
 	Public Class WeatherStation
         Implements ILocation
 
-        Public Property Code As String = "" Implements ILocation.Code
-		Public Property Name As String = "" Implements ILocation.Name
-		Public ReadOnly Property Caption As String Implements ILocation.Caption
+        Public Property Code As String = ""
+		Public Property Name As String = ""
+		Public ReadOnly Property Caption As String
 			Get
 				' Uses full-width parentheses, so Name "Alpha" and Code "X12A" give "Alpha（X12A）".
 				Return Name & "（" & Code & "）"
@@ -20,7 +20,7 @@ Namespace Data.Weather
 
 		Public Property Latitude As Single = 0 Implements ILocation.Latitude
 		Public Property Longitude As Single = 0 Implements ILocation.Longitude
-		Public Property Elevation As Short = 0 Implements ILocation.Elevation
+		Public Property Elevation As Short = 0
 
 		Public ReadOnly Property ElevationFeet As Short
 			Get
@@ -153,12 +153,12 @@ Namespace Data.Weather
 
 				' 91 is the character after "Z", so the carry moves into the preceding character.
 				Case 91
-					cCode = cCode.First & Chr(Asc(cCode.Substring(1, 1)) + 1) & "AA"
+					cCode = cCode.First & Chr(Asc(cCode.Substring(1, 1)) + 1) & "A"
 
 					Select Case Asc(cCode.Substring(1, 1))
 
 						Case 58
-							Return "Z" & cCode.First & "A"
+							Return "Z" & cCode.First & "AA"
 
 						Case 91
 							cCode = Chr(Asc(cCode.First) + 1) & "AA"

@@ -318,5 +318,380 @@ Namespace My.Resources
                 Return ResourceManager.GetString("MapWeatherIconType", resourceCulture)
             End Get
         End Property
+    
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
+        Friend ReadOnly Property xs() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("xs", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
+        Friend ReadOnly Property xu() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("xu", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
+        Friend ReadOnly Property xt() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("xt", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
+        Friend ReadOnly Property xr() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("xr", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
+        Friend ReadOnly Property xx() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("xx", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_in() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_in", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aDate() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aDate", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aTitleSep() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aTitleSep", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_awayFrom() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_awayFrom", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_anAngle() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_anAngle", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aHDash() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aHDash", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_atGusts() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_atGusts", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aS() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aS", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aVF() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aVF", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aVF4() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aVF4", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aSep() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aSep", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aV() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aV", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aM() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aM", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aKM() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aKM", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aLP() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aLP", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aCI() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aCI", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aRP() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aRP", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aFew() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aFew", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aScattered() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aScattered", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aBroken() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aBroken", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aOvercast() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aOvercast", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aUnknown() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aUnknown", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aFtAMSL() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aFtAMSL", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aTemp() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aTemp", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aDSC() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aDSC", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aF() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aF", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aHpaS() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aHpaS", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_anINCHHG() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_anINCHHG", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aLayer() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aLayer", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aTxt1() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aTxt1", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aAltitude() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aAltitude", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aFt() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aFt", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aLayerAngle() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aLayerAngle", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aFors() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aFors", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aKT() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aKT", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
+        Friend ReadOnly Property weatherSituationCtrl_aLayerDSC() As String
+            Get
+                Return ResourceManager.GetString("weatherSituationCtrl_aLayerDSC", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

@@ -137,8 +137,8 @@ Public Class NetworkBridgeListEditor
             IsEditMode = True
 
             HostTextBox.Text = EntryList.SelectedItem.ToString.Split(":"c)(0)
-            ' Entries must hold a colon, as Save writes them: part 0 is the host, part 1 the port.
-            PortTextBox.Text = EntryList.SelectedItem.ToString.Split(":"c)(1)
+            ' Part 0 is the host, part 1 the port; an entry without a colon has no port.
+            PortTextBox.Text = (EntryList.SelectedItem.ToString & ":").Split(":"c)(1)
 
             RemoveButton.Visible = True
 

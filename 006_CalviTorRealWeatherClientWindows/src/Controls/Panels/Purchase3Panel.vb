@@ -212,8 +212,8 @@ Namespace Controls.Panels
           If WebApiSupporter.CompleteOrder(OrderId) Then
             MainForm.SetStatusReady()
             MessageBox.Show(CommonConfiguration.Localize(
-              "MessageBox.PaymentMethodInformation.Text" & CType(PaymentMethodComboBox.SelectedItem, ListItem).Key &
-              "MessageBox.PaymentMethodInformation.Text", Nothing),
+              "MessageBox.PaymentMethodInformation" & CType(PaymentMethodComboBox.SelectedItem, ListItem).Key &
+              ".Text", Nothing),
                             CommonConfiguration.Localize("MessageBox.Notice.Caption", Nothing),
                             MessageBoxButtons.OK, MessageBoxIcon.Information)
             If CType(Me.PaymentMethodComboBox.SelectedItem, ListItem).Key =

@@ -268,6 +268,33 @@ Namespace My.Resources
             End Get
         End Property
 
+        '''<summary>
+        '''  Looks up a localized string similar to https://www.sample-site.example/account/logout.
+        '''</summary>
+        Friend ReadOnly Property UrlApiLogout() As String
+            Get
+                Return ResourceManager.GetString("UrlApiLogout", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to The user name or the password is not valid..
+        '''</summary>
+        Friend ReadOnly Property MessageAccountInvalidBody() As String
+            Get
+                Return ResourceManager.GetString("MessageAccountInvalidBody", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Account.
+        '''</summary>
+        Friend ReadOnly Property MessageAccountInvalidSubject() As String
+            Get
+                Return ResourceManager.GetString("MessageAccountInvalidSubject", resourceCulture)
+            End Get
+        End Property
+
     End Module
 
 End Namespace

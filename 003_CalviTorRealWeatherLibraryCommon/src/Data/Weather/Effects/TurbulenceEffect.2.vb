@@ -104,25 +104,25 @@ Public Class TurbulenceEffect
 #Region " Methods / Functions "
 
     ''' <summary>
-    ''' Writes the settings only; the random source and the time of the last change are not stored.
-    ''' areaPolygon is written only when set.
+    ''' Writes the settings only, as the "te" element with the lower-case names FromXml reads; the
+    ''' random source and the time of the last change are not stored. areapolygon is written only when set.
     ''' </summary>
     Public Function ToXml(ByVal pDocument As XmlDocument) As XmlElement
-        Dim rElement As XmlElement = pDocument.CreateElement("TurbulenceEffect")
+        Dim rElement As XmlElement = pDocument.CreateElement("te")
 
         With rElement
-            .SetAttribute("fromAltitude", FromAltitude.ToString)
-            .SetAttribute("toAltitude", ToAltitude.ToString)
-            .SetAttribute("directionFactor", DirectionFactor.ToString)
-            .SetAttribute("directionType", DirectionType.ToString)
-            .SetAttribute("directionVariation", DirectionVariation.ToString)
-            .SetAttribute("directionFrom", DirectionFrom.ToString)
-            .SetAttribute("directionTo", DirectionTo.ToString)
-            .SetAttribute("directionChangeDuration", DirectionChangeDuration.ToString)
-            .SetAttribute("speedFactor", SpeedFactor.ToString)
-            .SetAttribute("maximumSpeedVariance", MaximumSpeedVariance.ToString)
+            .SetAttribute("fromaltitude", FromAltitude.ToString)
+            .SetAttribute("toaltitude", ToAltitude.ToString)
+            .SetAttribute("directionfactor", DirectionFactor.ToString)
+            .SetAttribute("directiontype", DirectionType.ToString)
+            .SetAttribute("directionvariation", DirectionVariation.ToString)
+            .SetAttribute("directionfrom", DirectionFrom.ToString)
+            .SetAttribute("directionto", DirectionTo.ToString)
+            .SetAttribute("directionchangeduration", DirectionChangeDuration.ToString)
+            .SetAttribute("speedfactor", SpeedFactor.ToString)
+            .SetAttribute("maximumspeedvariance", MaximumSpeedVariance.ToString)
 
-            If AreaPolygon IsNot Nothing Then .SetAttribute("areaPolygon", AreaPolygon.ToString)
+            If AreaPolygon IsNot Nothing Then .SetAttribute("areapolygon", AreaPolygon.ToString)
         End With
 
         Return rElement

@@ -18,7 +18,7 @@ namespace MibeLix.Prepar3D.SimConnect {
     /// __hSimConnect to the native call and turns a negative HRESULT into an exception through
     /// Marshal.ThrowExceptionForHR. Received messages reach subscribers through the OnRecv* events.
     /// </summary>
-    public class SimConnect :
+    public partial class SimConnect :
         IDisposable
     {
         /// <summary>
