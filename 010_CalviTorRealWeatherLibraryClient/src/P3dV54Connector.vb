@@ -82,9 +82,9 @@ Public Class P3dV54Connector
                     ' the order the fields were added.
                     .AddToDataDefinition(DataDefinition.AircraftPosition, "PLANE LATITUDE", "DEGREES", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
                     .AddToDataDefinition(DataDefinition.AircraftPosition, "PLANE LONGITUDE", "DEGREES", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
-                    .AddToDataDefinition(DataDefinition.AircraftPosition, "GROUND VELOCITY", "feet", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED) 'Altitude above sea level.
+                    .AddToDataDefinition(DataDefinition.AircraftPosition, "PLANE ALTITUDE", "feet", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED) 'Altitude above sea level.
                     .AddToDataDefinition(DataDefinition.AircraftPosition, "SIM ON GROUND", "Bool", SIMCONNECT_DATATYPE.INT32, 0, SimConnect.SIMCONNECT_UNUSED)
-                    .AddToDataDefinition(DataDefinition.AircraftPosition, "PLANE ALTITUDE", "Knots", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
+                    .AddToDataDefinition(DataDefinition.AircraftPosition, "GROUND VELOCITY", "Knots", SIMCONNECT_DATATYPE.FLOAT64, 0, SimConnect.SIMCONNECT_UNUSED)
                 End With
                 Fsx.RegisterDataDefineStruct(Of AircraftPosition)(DataDefinition.AircraftPosition)
 

@@ -60,7 +60,7 @@ namespace WebServices
                     case "GetProductProperty":
                         string productId = a.PackedGuid("pProductId").ToString(), property = a.Packed("pPropertyName");
                         string[] entry = products.FirstOrDefault(p => p[1] == productId && p[2] == property) ?? throw new ServiceFault("Unknown product property " + property);
-                        return Packing.Pack(entry[3].Replace("{base}", baseAddress));
+                        return Packing.Pack(string.Join(";", entry.Skip(3)).Replace("{base}", baseAddress));
                     case "GetProductDerivate": return Packing.Pack(Find(derivates, 0, a.Text("pTypeKey"), "product type")[1]);
                     case "ValidateLogin": return Packing.PackBoolean(FindUser(a) != null);
                     case "GetUserData": return Packing.Pack((FindUser(a) ?? throw new ServiceFault("Invalid login.")).Skip(2).ToArray());

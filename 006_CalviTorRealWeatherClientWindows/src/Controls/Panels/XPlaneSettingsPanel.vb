@@ -53,12 +53,13 @@ Namespace Controls.Panels
 
         Private Sub SaveLink_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles SaveLink.LinkClicked
 
-            MainForm.SetStatusWorking()
             Dim path As String = PathTextBox.Text
             Dim url As String = UdpHostTextBox.Text
             ' Convert.ToInt32 throws on empty, non-numeric or out-of-range port text. It runs
-            ' before any assignment, so the stored configuration stays unchanged then.
+            ' before any assignment and before the status is set to working, so the stored
+            ' configuration and the status stay unchanged then.
             Dim port As Int32 = Convert.ToInt32(UdpPortTextBox.Text)
+            MainForm.SetStatusWorking()
 
             XPlaneEngineConfiguration.Path = path
             XPlaneEngineConfiguration.UdpHost = url
