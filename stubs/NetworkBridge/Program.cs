@@ -3,10 +3,10 @@
 // own (an aircraft, weather stations and their observations, a menu, the text shown, a 64 KiB offset memory) and
 // answers the commands the client sends, no others.
 //
-// Start:  dotnet NetworkBridge.dll <port>
-// It listens on 127.0.0.1:<port>, answers "get_port" there with its data port, and prints "listening <port>" once
-// ready. Lines typed on its standard input act as the simulator's user: "click <menu key>" clicks a menu item,
-// "quit" closes the simulator.
+// Start:  dotnet NetworkBridge.dll <port> [<latitude> <longitude>]
+// The aircraft stands on the ground at the given position (default 47.5, 8.5). It listens on 127.0.0.1:<port>,
+// answers "get_port" there with its data port, and prints "listening <port>" once ready. Lines typed on its standard
+// input act as the simulator's user: "click <menu key>" clicks a menu item, "quit" closes the simulator.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -24,6 +24,12 @@ namespace NetworkBridge
         private static int Main(string[] args)
         {
             var simulator = new Simulator();
+            if (args.Length >= 3)
+            {
+                simulator.Latitude = double.Parse(args[1], CultureInfo.InvariantCulture);
+                simulator.Longitude = double.Parse(args[2], CultureInfo.InvariantCulture);
+                simulator.Refresh();
+            }
             var data = new TcpListener(IPAddress.Loopback, 0);
             var control = new TcpListener(IPAddress.Loopback, int.Parse(args[0], CultureInfo.InvariantCulture));
             data.Start();

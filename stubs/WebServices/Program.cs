@@ -55,6 +55,8 @@ namespace WebServices
             Console.WriteLine("listening " + port);
             while (Console.ReadLine() is string command)
                 if (command.StartsWith("pay ", StringComparison.Ordinal)) shop.SetPaid(Guid.Parse(command.Substring(4)));
+            // Without an input, it serves until it is stopped.
+            Thread.Sleep(Timeout.Infinite);
             return 0;
         }
 

@@ -10,11 +10,17 @@ Namespace Supporters
         ''' <summary>
         ''' Each call builds, opens and closes its own client. The size quotas are raised to
         ''' Int32.MaxValue so that large listings and portions are not refused by the binding's
-        ''' default limits.
+        ''' default limits. The address is the program's setting, the client endpoint of contract
+        ''' JalroniaWebApi.IWebApi in its .config; without one it is the address below.
         ''' </summary>
         Private Shared Function GetWebApiClient() As WebApiClient
             Dim _Binding As New BasicHttpBinding()
-            Dim _WebApiClient As New WebApiClient(_Binding, New EndpointAddress("https://www.calvitor-realweather.com/WebApi/"))
+            Dim _Address As New EndpointAddress("https://www.calvitor-realweather.com/WebApi/")
+            Try
+                _Address = New ChannelFactory(Of IWebApi)("*").Endpoint.Address
+            Catch ex As InvalidOperationException
+            End Try
+            Dim _WebApiClient As New WebApiClient(_Binding, _Address)
             _Binding.MaxReceivedMessageSize = Int32.MaxValue
             _Binding.ReaderQuotas.MaxArrayLength = Int32.MaxValue
             _WebApiClient.Open()

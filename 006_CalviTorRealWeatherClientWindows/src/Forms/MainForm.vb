@@ -154,20 +154,27 @@ Public Class MainForm
 
     ''' <summary>
     ''' Each address of ClientConfiguration.OnlineUpdateUrls is a text listing with one line per
-    ''' version, "version;address of the setup file". A version newer than the program's is
+    ''' version, "version;address of the setup file" (the addresses are mirrors). A version newer than the program's is
     ''' downloaded (DownloadUpdatePanel) and its setup started with the language and the install
     ''' folder, as the setup program takes them for an update; then the program ends. Silent: no
     ''' message when there is no update or the check fails.
     ''' </summary>
     Friend Sub CheckForUpdates(ByVal pSilent As Boolean)
         Dim newest As String() = Nothing
+        Dim listing As String
         Dim newestVersion As New Version(CommonConfiguration.Version)
         Dim setupPath As String = CommonConfiguration.WorkingPath & "\" & ClientConfiguration.LastDownloadedUpdateSetupFilePath
 
         Try
             SetStatusWorking()
             For Each url As String In ClientConfiguration.OnlineUpdateUrls.Where(Function(qUrl) qUrl.Length > 0)
-                For Each line As String In Text.Encoding.UTF8.GetString(NetSupporter.HttpDownload(url, 30, 2, Nothing)).Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                ' An address that does not answer is passed over for the next.
+                Try
+                    listing = System.Text.Encoding.UTF8.GetString(NetSupporter.HttpDownload(url, 30, 2, Nothing))
+                Catch ex As Exception
+                    Continue For
+                End Try
+                For Each line As String In listing.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
                     Dim values As String() = line.Split(";"c)
                     If values.Length = 2 AndAlso New Version(values(0)) > newestVersion Then
                         newest = values

@@ -2,9 +2,7 @@ Option Strict On
 Option Explicit On
 Option Infer Off
 
-Imports System.Configuration
 Imports System.Globalization
-Imports System.ServiceModel
 Imports CalviTor.RealWeather.Library.Client.WebApi
 Imports CalviTor.RealWeather.Library.Common.Environment
 
@@ -36,14 +34,11 @@ Namespace Supporters
     End Sub
 
     ''' <summary>
-    ''' The service address is the program's setting "WebApiServiceAddress" (appSettings of its
-    ''' .config). Without it, EndpointAddress throws and the call fails as WebApiException.
+    ''' The service's endpoint (address and binding) is the program's setting: the client endpoint of
+    ''' contract WebApi.WebApiServiceSoap in its .config. Without one, the call fails as WebApiException.
     ''' </summary>
     Private Shared Function GetWebApiClient() As WebApiServiceSoapClient
-      Dim lBinding As New BasicHttpBinding()
-      lBinding.MaxReceivedMessageSize = Int32.MaxValue
-      lBinding.ReaderQuotas.MaxArrayLength = Int32.MaxValue
-      Dim lClient As New WebApiServiceSoapClient(lBinding, New EndpointAddress(ConfigurationManager.AppSettings("WebApiServiceAddress")))
+      Dim lClient As New WebApiServiceSoapClient()
       lClient.Open()
       Return lClient
     End Function

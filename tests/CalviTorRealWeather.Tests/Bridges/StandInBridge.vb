@@ -16,8 +16,9 @@ Namespace Bridges
 
         Public ReadOnly Property Port As Integer = FreePort()
 
-        Public Sub New()
-            mProcess = New Process With {.StartInfo = New ProcessStartInfo("dotnet", """" & BridgeDll() & """ " & Port) With {
+        ''' <param name="pAircraft">"latitude longitude" of the bridge's aircraft, or "" for its default.</param>
+        Public Sub New(Optional pAircraft As String = "")
+            mProcess = New Process With {.StartInfo = New ProcessStartInfo("dotnet", """" & BridgeDll() & """ " & Port & " " & pAircraft) With {
                 .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}}
             AddHandler mProcess.OutputDataReceived, Sub(sender, e) If e.Data = "listening " & Port Then mReady.Set()
             mProcess.Start()

@@ -35,6 +35,8 @@ Namespace Connectors
       Assert.Equal(256S, mConnector.GetShort(lRate))
       Assert.Equal(0, mConnector.GetByte(lReady))
       mConnector.Unlock()
+      mConnector.Close()
+      Assert.False(mConnector.IsOpen)
     End Sub
 
     <Fact>

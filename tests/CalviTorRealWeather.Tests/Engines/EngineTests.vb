@@ -74,6 +74,7 @@ Namespace Engines
             lEngine.Start(mRecipient)
             Assert.True(mRecipient.WaitFor("InitialWeatherSetCompleted"))
             Assert.True(mRecipient.WaitFor("NearestWeatherSituationChanged"))
+            Assert.True(WaitUntil(Function() BitConverter.ToDouble(FsuipcSimulator.Memory, &H2DF0) > 0 AndAlso BitConverter.ToDouble(FsuipcSimulator.Memory, &H2DE8) > 0))
             lEngine.Stop()
 
             ' The block of the last situation set, applied (stamp advanced) and activated.
@@ -164,11 +165,25 @@ Namespace Engines
                     Case "Esp" : EspEngineConfiguration.Save(lElement)
                     Case "XPlane" : XPlaneEngineConfiguration.Save(lElement)
                 End Select
-                Assert.Equal(From qAttribute As XmlAttribute In lLoaded.Attributes Select qAttribute.Name & "=" & qAttribute.Value Order By Name,
-                             From qAttribute As XmlAttribute In lElement.Attributes Select qAttribute.Name & "=" & qAttribute.Value Order By Name)
+                Assert.Equal(Attributes(lLoaded), Attributes(lElement))
             Next
             Assert.Equal(49000, XPlaneEngineConfiguration.UdpPort)
         End Sub
+
+        ''' <summary>
+        ''' Waits up to 30 s until pCondition holds.
+        ''' </summary>
+        Private Shared Function WaitUntil(pCondition As Func(Of Boolean)) As Boolean
+            For lWait As Integer = 0 To 600
+                If pCondition() Then Return True
+                Thread.Sleep(50)
+            Next
+            Return False
+        End Function
+
+        Private Shared Function Attributes(pElement As XmlElement) As IEnumerable(Of String)
+            Return pElement.Attributes.Cast(Of XmlAttribute).Select(Function(q) q.Name & "=" & q.Value).OrderBy(Function(q) q)
+        End Function
 
         ''' <summary>
         ''' Records what an engine reports, as the main window receives it.
@@ -184,13 +199,7 @@ Namespace Engines
             ''' Waits up to 30 s until the call was reported pCount times.
             ''' </summary>
             Friend Function WaitFor(pCall As String, Optional pCount As Integer = 1) As Boolean
-                For lWait As Integer = 0 To 600
-                    SyncLock Calls
-                        If Calls.Where(Function(q) q = pCall).Count >= pCount Then Return True
-                    End SyncLock
-                    Thread.Sleep(50)
-                Next
-                Return False
+                Return WaitUntil(Function() Me.Calls.ToArray.Count(Function(q) q = pCall) >= pCount)
             End Function
 
             Private Sub Record(pCall As String)

@@ -15,7 +15,7 @@ Namespace Setup
     Public Class SetupTests
 
         Private ReadOnly _Target As String = Path.Combine(Path.GetTempPath(), "crw-setup-" & Guid.NewGuid().ToString("N"))
-        Private ReadOnly _Desktop As String = Path.Combine(_Target & "-desktop")
+        Private ReadOnly _Desktop As String = _Target & "-desktop"
 
         Public Sub New()
             Dim lFiles As String = Path.Combine(SetupConfiguration.SetupPath, "Files")
@@ -44,7 +44,7 @@ Namespace Setup
                 GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).
                     Invoke(pLink, {New LinkLabelLinkClickedEventArgs(pLink.Links(0))})
             Catch ex As TargetInvocationException
-                Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+                System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
             End Try
         End Sub
 
@@ -75,7 +75,7 @@ Namespace Setup
                 Assert.Equal(2, lForm.InstallPnl.InstallProgressBar.Value)
 
                 ' The shortcut is made, then the installed client is started; it is not in the Files here.
-                Assert.Throws(Of ComponentModel.Win32Exception)(Sub() Click(lForm.FinishedPnl.FinishHlk))
+                Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() Click(lForm.FinishedPnl.FinishHlk))
                 Dim lShortcut As String = File.ReadAllText(Path.Combine(_Desktop, "CalviTor Real Weather (X-Plane 11 Edition).lnk"))
                 Assert.Contains("Exec=" & _Target & "\CalviTor Real Weather.exe", lShortcut)
                 Assert.Contains("Path=" & _Target & vbLf, lShortcut)

@@ -210,7 +210,7 @@ Namespace Controls.Panels
                                                    CType(CType(Me.CountryCombo.SelectedItem, ListItem).Tag, Guid),
                                                    False,
                                                    False,
-                                                   New Guid(CommonConfiguration.Localize("Purchase2Panel.Usage.Undefined", Nothing)))
+                                                   New Guid(CommonConfiguration.Localize("%Purchase2Panel.Usage.Undefined%", Nothing)))
 
         'add license to order
         WebApiSupporter.AddOrderPosition(CreatedOrderId,
