@@ -22,7 +22,7 @@ Namespace Licensing
 
     Private Shared ReadOnly Property LicenseFilePath() As String
       Get
-        Return CommonConfiguration.DataPath & "License.xml"
+        Return CommonConfiguration.DataPath & "\License.xml"
       End Get
     End Property
 
@@ -31,7 +31,7 @@ Namespace Licensing
     ''' </summary>
     Public Shared Sub CheckLicenseFile()
       If File.Exists(LicenseFilePath) Then Return
-      Directory.CreateDirectory(Path.GetDirectoryName(LicenseFilePath))
+      Directory.CreateDirectory(CommonConfiguration.DataPath)
       Dim lDocument As New XmlDocument
       Dim lElement As XmlElement = lDocument.CreateElement("License")
       lElement.SetAttribute("SerialKey", "")
