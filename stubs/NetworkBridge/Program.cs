@@ -6,7 +6,8 @@
 // Start:  dotnet NetworkBridge.dll <port> [<latitude> <longitude>]
 // The aircraft stands on the ground at the given position (default 47.5, 8.5). It listens on 127.0.0.1:<port>,
 // answers "get_port" there with its data port, and prints "listening <port>" once ready. Lines typed on its standard
-// input act as the simulator's user: "click <menu key>" clicks a menu item, "quit" closes the simulator.
+// input act as the simulator's user: "click <menu key>" clicks a menu item, "quit" closes the simulator. Texts the
+// client displays are printed.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -78,6 +79,7 @@ namespace NetworkBridge
         public readonly byte[] Memory = new byte[0x10000];
         public double Latitude = 47.5, Longitude = 8.5, AltitudeFeet = 1500, GroundSpeedKnots = 0;
         public bool OnGround = true, Closed;
+        public readonly uint ServerVersion = 36; // the SimConnect server of Prepar3D v5.4
         public string Mode = "global";
         public int UpdateRate = -1;
         public readonly Dictionary<string, string> Stations = new Dictionary<string, string>();
@@ -204,8 +206,8 @@ namespace NetworkBridge
             {
                 case "Esp_Connect": espConnected = true; break;
                 case "Esp_Disconnect": espConnected = false; sim.Menu.Clear(); break;
-                case "Esp_GetSystemState": return "1";
-                case "Esp_GetServerVersion": return "36";
+                case "Esp_GetSystemState": return "1"; // running
+                case "Esp_GetServerVersion": return sim.ServerVersion.ToString(CultureInfo.InvariantCulture);
                 case "Esp_GetAircraftPosition": return Scaled(sim.Latitude) + "~" + Scaled(sim.Longitude);
                 case "Esp_GetAircraftGroundSpeed": return ((int)Math.Round(sim.GroundSpeedKnots)).ToString(CultureInfo.InvariantCulture);
                 case "Esp_IsAircraftOnGround": return sim.OnGround ? "True" : "False";
@@ -219,7 +221,10 @@ namespace NetworkBridge
                 case "Esp_CreateWeatherStation":
                     sim.Stations[p[0]] = p[1] + " " + Unscaled(p[2]) + " " + Unscaled(p[3]) + " " + Unscaled(p[4]);
                     break;
-                case "Esp_RemoveWeatherStation": sim.Stations.Remove(p[0]); sim.Observations.Remove(p[0]); break;
+                case "Esp_RemoveWeatherStation":
+                    if (!sim.Stations.Remove(p[0])) throw new KeyNotFoundException("No weather station " + p[0] + ".");
+                    sim.Observations.Remove(p[0]);
+                    break;
                 case "Esp_AddMenuItem": sim.Menu[p[0]] = p[1]; break;
                 case "Esp_AddSubMenuItem":
                     if (!sim.Menu.ContainsKey(p[0])) throw new KeyNotFoundException("No menu item " + p[0] + ".");

@@ -7,7 +7,8 @@
 // Both SOAP services take SOAP 1.1 envelopes (BasicHttpBinding) on any path and are told apart by the body element.
 //
 // Start:  dotnet WebServices.dll <port> [<data folder>]
-// It listens on http://127.0.0.1:<port>/ and prints "listening <port>" once ready. The data folder defaults to the
+// It listens on http://127.0.0.1:<port>/, prints "listening <port>" once ready, then one line per call (the SOAP
+// operation, or GET and the path). The data folder defaults to the
 // "data" folder beside the program. A line "pay <order id>" on its standard input, or a POST to /pay/<order id>,
 // marks an order paid; nothing else does.
 using System;
@@ -74,7 +75,10 @@ namespace WebServices
                 else if (request.HttpMethod == "POST")
                     Send(response, 200, "text/xml; charset=utf-8", Encoding.UTF8.GetBytes(Dispatch(XDocument.Load(request.InputStream))));
                 else
+                {
+                    Console.WriteLine("GET " + request.Url.AbsolutePath);
                     SendFile(response, request.Url.AbsolutePath.TrimStart('/'));
+                }
             }
             catch (Exception ex)
             {
@@ -90,6 +94,7 @@ namespace WebServices
         {
             XElement call = envelope.Root.Element(Soap + "Body").Elements().First();
             string operation = call.Name.LocalName;
+            Console.WriteLine(operation);
             var arguments = new Arguments(call);
             byte[] result;
             if (call.Name.Namespace == Shop.Namespace) result = shop.Call(operation, arguments);

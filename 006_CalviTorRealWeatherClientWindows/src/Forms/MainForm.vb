@@ -54,8 +54,26 @@ Public Class MainForm
             SimulatorMenu.DropDownItems.Add(item)
         Next
 
+        AlignLinksForMono(Me)
         UpdateMenus()
         ShowHome()
+    End Sub
+
+    ''' <summary>
+    ''' Mono's LinkLabel draws and answers only text aligned left (it measures right and centred text
+    ''' off the control), so under Mono the links are aligned left in their row; Windows keeps the
+    ''' designers' alignment.
+    ''' </summary>
+    Private Shared Sub AlignLinksForMono(ByVal pParent As Control)
+        If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        For Each child As Control In pParent.Controls
+            If TypeOf child Is LinkLabel Then
+                With CType(child, LinkLabel)
+                    .TextAlign = If(.TextAlign >= ContentAlignment.BottomLeft, ContentAlignment.BottomLeft, If(.TextAlign >= ContentAlignment.MiddleLeft, ContentAlignment.MiddleLeft, ContentAlignment.TopLeft))
+                End With
+            End If
+            AlignLinksForMono(child)
+        Next
     End Sub
 
 #End Region
@@ -203,6 +221,10 @@ Public Class MainForm
         End Try
     End Sub
 
+    Private Sub CheckForUpdatesItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CheckForUpdatesItem.Click
+        CheckForUpdates(False)
+    End Sub
+
     ''' <summary>
     ''' With the five command-line arguments the engine starts without the user: (0) the simulator
     ''' key, (1) the operation mode (FileMode, StaticDownload or DynamicDownload), (2) the collection
@@ -268,6 +290,7 @@ Public Class MainForm
 
     Private Sub ShowEspConnectionTest() Handles EspTestItem.Click
         Using form As New EspConnectionTestResultForm()
+            AlignLinksForMono(form)
             form.ShowDialog(Me)
         End Using
     End Sub

@@ -10,13 +10,15 @@ Namespace Bridges
 
     ''' <summary>
     ''' The connectors and engines in network bridge mode, against bridge stand-ins started by each test. The
-    ''' engines' settings are Shared, so engine tests share one collection.
+    ''' engines' settings are Shared: each test sets its bridges and leaves bridge mode off again.
     ''' </summary>
-    <Collection("Engine settings")>
+    <Collection("CommonConfiguration")>
     Public Class BridgeTests
         Implements IDisposable
 
         Public Sub Dispose() Implements IDisposable.Dispose
+            EspEngineConfiguration.UseNetworkBridge = False
+            Fs9EngineConfiguration.UseNetworkBridge = False
             NetworkBridgeClient.ClearCache()
         End Sub
 

@@ -141,6 +141,18 @@ Namespace Engines
         End Sub
 
         <Fact>
+        Public Sub Fs9EngineKeepsItsSetAtHalfSimulationRate()
+            Dim lEngine As New Fs9WeatherEngine With {.WeatherCollection = mCollection}
+
+            BitConverter.GetBytes(128S).CopyTo(FsuipcSimulator.Memory, &HC1A)
+            lEngine.Start(mRecipient)
+            Assert.True(mRecipient.WaitFor("InitialWeatherSetCompleted"))
+            Thread.Sleep(2500)
+            lEngine.Stop()
+            Assert.Single(mRecipient.Calls.Where(Function(q) q = "InitialWeatherSetStarted"))
+        End Sub
+
+        <Fact>
         Public Sub Fs9EngineReportsAFailedConnection()
             Dim lEngine As New Fs9WeatherEngine With {.WeatherCollection = mCollection}
 
