@@ -8,9 +8,8 @@
 //
 // Start:  dotnet WebServices.dll <port> [<data folder>]
 // It listens on http://127.0.0.1:<port>/, prints "listening <port>" once ready, then one line per call (the SOAP
-// operation, or GET and the path). The data folder defaults to the
-// "data" folder beside the program. A line "pay <order id>" on its standard input, or a POST to /pay/<order id>,
-// marks an order paid; nothing else does.
+// operation, or GET and the path). The data folder defaults to the "data" folder beside the program. A POST to
+// /pay/<order id> (a test's own call) marks an order paid; nothing else does.
 using System;
 using System.Globalization;
 using System.IO;
@@ -54,9 +53,6 @@ namespace WebServices
                 }
             }) { IsBackground = true }.Start();
             Console.WriteLine("listening " + port);
-            while (Console.ReadLine() is string command)
-                if (command.StartsWith("pay ", StringComparison.Ordinal)) shop.SetPaid(Guid.Parse(command.Substring(4)));
-            // Without an input, it serves until it is stopped.
             Thread.Sleep(Timeout.Infinite);
             return 0;
         }
@@ -136,14 +132,15 @@ namespace WebServices
         }
     }
 
-    // The parameters of a call, by element name; an element left out (a Nothing argument) reads as null.
+    // The parameters of a call: elements in the service's namespace, by name. An element left out (a Nothing
+    // argument), or in another namespace, reads as null.
     internal sealed class Arguments
     {
         private readonly XElement call;
 
         public Arguments(XElement call) { this.call = call; }
 
-        public string Text(string name) => call.Elements().FirstOrDefault(e => e.Name.LocalName == name)?.Value;
+        public string Text(string name) => call.Element(call.Name.Namespace + name)?.Value;
 
         public byte[] Bytes(string name) => Text(name) is string text ? Convert.FromBase64String(text) : null;
 

@@ -212,7 +212,7 @@ Public Class MainForm
             DisplayContentPanel(DownloadUpdatePnl)
             DownloadUpdatePnl.Initialize()
             DownloadUpdatePnl.PerformDownload(newest(1), setupPath)
-            Process.Start(setupPath, "en """ & CommonConfiguration.WorkingPath & """")
+            Process.Start(New ProcessStartInfo(setupPath, "en """ & CommonConfiguration.WorkingPath & """") With {.UseShellExecute = False})
             End
         Catch ex As Exception
             SetStatusReady()

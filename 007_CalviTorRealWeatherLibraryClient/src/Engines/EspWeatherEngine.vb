@@ -595,7 +595,8 @@ Namespace Engines
                 Me.HadSimulatorConnectionError = True
                 NotifyStoppedThread(0)
 
-            Catch lFsuipcException As Connectors.FsConnector.TimeOutException
+            Catch lFsuipcException As Exception When TypeOf lFsuipcException Is Connectors.FsConnector.TimeOutException OrElse TypeOf lFsuipcException.InnerException Is Connectors.FsConnector.TimeOutException
+                ' The connectors hand a time-out on as the inner exception of a CommunicationException.
                 'Warning.
                 CommonConfiguration.LogInformation("The engine was disconnected successfully.", "EspWeatherEngine.OperationProc")
                 ' Once the simulator has closed, the connection is not torn down here and the

@@ -208,7 +208,7 @@ Namespace Engines
 
                         ' A complete reload takes twice RefreshStationDistance, as in
                         ' EspWeatherEngine; the simulation rate does not change it.
-                        balloonMode = 2 * simulationRate
+                        balloonMode = 2
 
                         '.nCalculate move distance
                         If lastTransferAtPosition Is Nothing = False Then

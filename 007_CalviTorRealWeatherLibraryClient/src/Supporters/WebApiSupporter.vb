@@ -3,6 +3,7 @@ Option Explicit On
 Option Infer Off
 
 Imports System.Globalization
+Imports CalviTor.RealWeather.Library.Client.Supporters.PackingSupporter
 Imports CalviTor.RealWeather.Library.Client.WebApi
 Imports CalviTor.RealWeather.Library.Common.Environment
 
@@ -64,11 +65,11 @@ Namespace Supporters
     ''' </summary>
     Public Shared Function GetProductProperty(pPropertyName As String, pProductKey As String) As String
       Return CallService("GetProductProperty", Function(c As WebApiServiceSoapClient) _
-        PackingSupporter.ee(c.GetProductProperty(PackingSupporter.ec(PackingSupporter.eg(c.GetProduct(pProductKey))), PackingSupporter.Pack(pPropertyName))))
+        ee(c.GetProductProperty(ec(eg(c.GetProduct(pProductKey))), Pack(pPropertyName))))
     End Function
 
     Public Shared Function GetProductDerivate(pTypeKey As String) As Guid
-      Return CallService("GetProductDerivate", Function(c As WebApiServiceSoapClient) PackingSupporter.eg(c.GetProductDerivate(pTypeKey)))
+      Return CallService("GetProductDerivate", Function(c As WebApiServiceSoapClient) eg(c.GetProductDerivate(pTypeKey)))
     End Function
 
 #End Region
@@ -76,18 +77,18 @@ Namespace Supporters
 #Region "User functions"
 
     Public Shared Function ValidateLogin(pEMailOrUserName As String, pPassword As Byte()) As Boolean
-      Return CallService("ValidateLogin", Function(c As WebApiServiceSoapClient) PackingSupporter.ei(c.ValidateLogin(pEMailOrUserName, pPassword)))
+      Return CallService("ValidateLogin", Function(c As WebApiServiceSoapClient) ei(c.ValidateLogin(pEMailOrUserName, pPassword)))
     End Function
 
     Public Shared Function GetUserData(pEMailOrUserName As String, pPassword As Byte()) As String()
-      Return CallService("GetUserData", Function(c As WebApiServiceSoapClient) PackingSupporter.ef(c.GetUserData(pEMailOrUserName, pPassword)))
+      Return CallService("GetUserData", Function(c As WebApiServiceSoapClient) ef(c.GetUserData(pEMailOrUserName, pPassword)))
     End Function
 
     ''' <summary>
     ''' The reply holds each country as its id followed by its name.
     ''' </summary>
     Public Shared Function GetCountries() As IEnumerable(Of KeyValuePair(Of Guid, String))
-      Dim lValues As String() = CallService("GetCountries", Function(c As WebApiServiceSoapClient) PackingSupporter.ef(c.GetCountries()))
+      Dim lValues As String() = CallService("GetCountries", Function(c As WebApiServiceSoapClient) ef(c.GetCountries()))
       Dim lCountries As New List(Of KeyValuePair(Of Guid, String))
       For I As Integer = 0 To lValues.Length - 2 Step 2
         lCountries.Add(New KeyValuePair(Of Guid, String)(New Guid(lValues(I)), lValues(I + 1)))
@@ -106,35 +107,35 @@ Namespace Supporters
     Public Shared Function CreateOrder(pConnectedUserId As Guid, pName As String, pEMailAddress As String, pPhone As String,
                                        pCompany As String, pZipCode As String, pCity As String, pNote As String,
                                        pCountryId As Guid, pFastTrack As Boolean, pRegisteredMail As Boolean, pLanguageId As Guid) As Guid
-      Return CallService("CreateOrder", Function(c As WebApiServiceSoapClient) PackingSupporter.eg(
+      Return CallService("CreateOrder", Function(c As WebApiServiceSoapClient) eg(
         c.CreateOrder(pConnectedUserId, pEMailAddress, pName, pNote, "", pZipCode, pCity, "", pCountryId, pFastTrack, pRegisteredMail, pLanguageId)))
     End Function
 
     Public Shared Sub AddOrderPosition(pOrderId As Guid, pProductDerivateId As Guid, pAmount As Byte)
-      CallService("AddOrderPosition", Function(c As WebApiServiceSoapClient) c.AddOrderPosition(PackingSupporter.ec(pOrderId), PackingSupporter.ec(pProductDerivateId), pAmount))
+      CallService("AddOrderPosition", Function(c As WebApiServiceSoapClient) c.AddOrderPosition(ec(pOrderId), ec(pProductDerivateId), pAmount))
     End Sub
 
     Public Shared Function IsPaymentMethodAllowed(pOrderId As Guid, pPaymentMethodCode As String) As Boolean
-      Return CallService("IsPaymentMethodAllowed", Function(c As WebApiServiceSoapClient) PackingSupporter.ei(c.IsPaymentMethodAllowed(PackingSupporter.ec(pOrderId), pPaymentMethodCode)))
+      Return CallService("IsPaymentMethodAllowed", Function(c As WebApiServiceSoapClient) ei(c.IsPaymentMethodAllowed(ec(pOrderId), pPaymentMethodCode)))
     End Function
 
     Public Shared Function IsVatActive(pOrderId As Guid) As Boolean
-      Return CallService("IsVatActive", Function(c As WebApiServiceSoapClient) PackingSupporter.ei(c.IsVatActive(PackingSupporter.ec(pOrderId))))
+      Return CallService("IsVatActive", Function(c As WebApiServiceSoapClient) ei(c.IsVatActive(ec(pOrderId))))
     End Function
 
     Public Shared Function GetOrderTotal(pOrderId As Guid) As Decimal
-      Return CallService("GetOrderTotal", Function(c As WebApiServiceSoapClient) Convert.ToDecimal(PackingSupporter.ee(c.GetOrderTotal(PackingSupporter.ec(pOrderId))), CultureInfo.InvariantCulture))
+      Return CallService("GetOrderTotal", Function(c As WebApiServiceSoapClient) Convert.ToDecimal(ee(c.GetOrderTotal(ec(pOrderId))), CultureInfo.InvariantCulture))
     End Function
 
     Public Shared Function GetCouponCode(pOrderId As Guid) As Guid
-      Return CallService("GetCouponCode", Function(c As WebApiServiceSoapClient) PackingSupporter.eg(c.GetCouponCode(PackingSupporter.ec(pOrderId))))
+      Return CallService("GetCouponCode", Function(c As WebApiServiceSoapClient) eg(c.GetCouponCode(ec(pOrderId))))
     End Function
 
     ''' <summary>
     ''' The reply is the service's reason for refusing the code; an empty reply means it was applied.
     ''' </summary>
     Public Shared Function ApplyCouponCode(pOrderId As Guid, pCouponCode As String, ByRef pError As String) As Boolean
-      pError = CallService("ApplyCouponCode", Function(c As WebApiServiceSoapClient) PackingSupporter.ee(c.ApplyCouponCode(PackingSupporter.ec(pOrderId), PackingSupporter.Pack(pCouponCode))))
+      pError = CallService("ApplyCouponCode", Function(c As WebApiServiceSoapClient) ee(c.ApplyCouponCode(ec(pOrderId), Pack(pCouponCode))))
       Return pError = ""
     End Function
 
@@ -143,9 +144,8 @@ Namespace Supporters
     ''' </summary>
     Public Shared Sub SetPaymentData(pOrderId As Guid, pType As String, pCardType As String, pCardNumber As String,
                                      pCardOwner As String, pCardValidUntil As String, pCardCode As String)
-      CallService("SetPaymentData", Function(c As WebApiServiceSoapClient) c.SetPaymentData(PackingSupporter.ec(pOrderId), PackingSupporter.Pack(pType),
-        PackingSupporter.Pack(pCardType), PackingSupporter.Pack(pCardOwner), PackingSupporter.Pack(pCardNumber),
-        PackingSupporter.Pack(pCardValidUntil), PackingSupporter.Pack(pCardCode)))
+      CallService("SetPaymentData", Function(c As WebApiServiceSoapClient) c.SetPaymentData(ec(pOrderId), Pack(pType), Pack(pCardType),
+        Pack(pCardOwner), Pack(pCardNumber), Pack(pCardValidUntil), Pack(pCardCode)))
     End Sub
 
     ''' <summary>
@@ -153,13 +153,13 @@ Namespace Supporters
     ''' for DisplayExceptionMessage.
     ''' </summary>
     Public Shared Function CompleteOrder(pOrderId As Guid) As Boolean
-      If CallService("CompleteOrder", Function(c As WebApiServiceSoapClient) PackingSupporter.ei(c.CompleteOrder(PackingSupporter.ec(pOrderId)))) Then Return True
+      If CallService("CompleteOrder", Function(c As WebApiServiceSoapClient) ei(c.CompleteOrder(ec(pOrderId)))) Then Return True
       mLastException = New WebApiException("CompleteOrder", Nothing)
       Return False
     End Function
 
     Public Shared Function GetPayPalCheckoutLink(pOrderId As Guid) As String
-      Return CallService("GetPayPalCheckoutLink", Function(c As WebApiServiceSoapClient) PackingSupporter.ee(c.GetPayPalCheckoutLink(PackingSupporter.ec(pOrderId))))
+      Return CallService("GetPayPalCheckoutLink", Function(c As WebApiServiceSoapClient) ee(c.GetPayPalCheckoutLink(ec(pOrderId))))
     End Function
 
 #End Region

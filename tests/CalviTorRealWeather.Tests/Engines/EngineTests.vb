@@ -131,6 +131,18 @@ Namespace Engines
         End Sub
 
         <Fact>
+        Public Sub EspEngineReportsASimulatorThatStopsResponding()
+            Dim lEngine As New EspWeatherEngine("P3DV5.4") With {.WeatherCollection = mCollection}
+
+            lEngine.Start(mRecipient)
+            Assert.True(mRecipient.WaitFor("InitialWeatherSetCompleted"))
+            Simulator.Responding = False
+            Assert.True(mRecipient.WaitFor("FlightSimulatorNotResponding"))
+            lEngine.Stop()
+            Assert.DoesNotContain("Exception", mRecipient.Calls)
+        End Sub
+
+        <Fact>
         Public Sub EspEngineWithAnUnknownKeyReportsAnError()
             Dim lEngine As New EspWeatherEngine("FSX") With {.WeatherCollection = mCollection}
 

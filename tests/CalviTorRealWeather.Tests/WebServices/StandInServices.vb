@@ -18,7 +18,7 @@ Namespace WebServices
 
         Public Sub New()
             mProcess = New Process With {.StartInfo = New ProcessStartInfo("dotnet", """" & ServicesDll() & """ " & Port) With {
-                .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}}
+                .UseShellExecute = False, .RedirectStandardOutput = True}}
             AddHandler mProcess.OutputDataReceived, Sub(sender, e) If e.Data = "listening " & Port Then mReady.Set()
             mProcess.Start()
             mProcess.BeginOutputReadLine()
