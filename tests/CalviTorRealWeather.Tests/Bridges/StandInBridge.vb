@@ -1,6 +1,5 @@
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Threading
 
 Namespace Bridges
 
@@ -9,25 +8,18 @@ Namespace Bridges
     ''' its console click a menu item ("click key") or close the simulator ("quit").
     ''' </summary>
     Friend NotInheritable Class StandInBridge
-        Implements IDisposable
+        Inherits StandInProgram
 
-        Private ReadOnly mProcess As Process
-        Private ReadOnly mReady As New ManualResetEventSlim
-
-        Public ReadOnly Property Port As Integer = FreePort()
+        Public ReadOnly Property Port As Integer
 
         ''' <param name="pAircraft">"latitude longitude" of the bridge's aircraft, or "" for its default.</param>
         Public Sub New(Optional pAircraft As String = "")
-            mProcess = New Process With {.StartInfo = New ProcessStartInfo("dotnet", """" & BridgeDll() & """ " & Port & " " & pAircraft) With {
-                .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}}
-            AddHandler mProcess.OutputDataReceived, Sub(sender, e) If e.Data = "listening " & Port Then mReady.Set()
-            mProcess.Start()
-            mProcess.BeginOutputReadLine()
-            If Not mReady.Wait(60000) Then Throw New TimeoutException("The bridge stand-in did not start.")
+            Me.New(FreePort(), pAircraft)
         End Sub
 
-        Public Sub Type(pLine As String)
-            mProcess.StandardInput.WriteLine(pLine)
+        Private Sub New(pPort As Integer, pAircraft As String)
+            MyBase.New("NetworkBridge", pPort, pAircraft)
+            Port = pPort
         End Sub
 
         Public Shared Function FreePort() As Integer
@@ -36,22 +28,6 @@ Namespace Bridges
             FreePort = CType(lListener.LocalEndpoint, IPEndPoint).Port
             lListener.Stop()
         End Function
-
-        Private Shared Function BridgeDll() As String
-            Dim lFolder As String = AppDomain.CurrentDomain.BaseDirectory
-            Do While lFolder IsNot Nothing
-                Dim lDll As String = Path.Combine(lFolder, "stubs", "NetworkBridge", "bin", "Debug", "net10.0", "NetworkBridge.dll")
-                If File.Exists(lDll) Then Return lDll
-                lFolder = Path.GetDirectoryName(lFolder.TrimEnd(Path.DirectorySeparatorChar))
-            Loop
-            Throw New FileNotFoundException("The bridge stand-in is not built: dotnet build stubs/NetworkBridge")
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            If Not mProcess.HasExited Then mProcess.Kill()
-            mProcess.WaitForExit()
-            mProcess.Dispose()
-        End Sub
 
     End Class
 

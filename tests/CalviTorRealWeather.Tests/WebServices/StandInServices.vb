@@ -1,5 +1,4 @@
 Imports System.Net
-Imports System.Threading
 
 Namespace WebServices
 
@@ -8,21 +7,13 @@ Namespace WebServices
     ''' project's App.config.
     ''' </summary>
     Friend NotInheritable Class StandInServices
-        Implements IDisposable
+        Inherits StandInProgram
 
         Public Const Port As Integer = 48217
         Public Const BaseAddress As String = "http://127.0.0.1:48217/"
 
-        Private ReadOnly mProcess As Process
-        Private ReadOnly mReady As New ManualResetEventSlim
-
         Public Sub New()
-            mProcess = New Process With {.StartInfo = New ProcessStartInfo("dotnet", """" & ServicesDll() & """ " & Port) With {
-                .UseShellExecute = False, .RedirectStandardOutput = True}}
-            AddHandler mProcess.OutputDataReceived, Sub(sender, e) If e.Data = "listening " & Port Then mReady.Set()
-            mProcess.Start()
-            mProcess.BeginOutputReadLine()
-            If Not mReady.Wait(60000) Then Throw New TimeoutException("The web services stand-in did not start.")
+            MyBase.New("WebServices", Port, "")
         End Sub
 
         ''' <summary>
@@ -35,24 +26,8 @@ Namespace WebServices
         End Sub
 
         Public Shared Function DataFile(pName As String) As String
-            Return Path.Combine(Path.GetDirectoryName(ServicesDll()), "data", pName)
+            Return Path.Combine(Path.GetDirectoryName(StubDll("WebServices")), "data", pName)
         End Function
-
-        Private Shared Function ServicesDll() As String
-            Dim lFolder As String = AppDomain.CurrentDomain.BaseDirectory
-            Do While lFolder IsNot Nothing
-                Dim lDll As String = Path.Combine(lFolder, "stubs", "WebServices", "bin", "Debug", "net10.0", "WebServices.dll")
-                If File.Exists(lDll) Then Return lDll
-                lFolder = Path.GetDirectoryName(lFolder.TrimEnd(Path.DirectorySeparatorChar))
-            Loop
-            Throw New FileNotFoundException("The web services stand-in is not built: dotnet build stubs/WebServices")
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            If Not mProcess.HasExited Then mProcess.Kill()
-            mProcess.WaitForExit()
-            mProcess.Dispose()
-        End Sub
 
     End Class
 
