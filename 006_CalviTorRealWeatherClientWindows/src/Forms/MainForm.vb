@@ -44,6 +44,17 @@ Public Class MainForm
 
 #Region "Constructors"
 
+    ''' <summary>
+    ''' Under Mono a web service call (shop, licence, weather) made on a thread that has the windows'
+    ''' synchronization context now and then waits for its reply until the time-out, so there the
+    ''' window thread keeps none; it is set before the start's first call. Windows keeps it.
+    ''' </summary>
+    Shared Sub New()
+        If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+    End Sub
+
     Public Sub New()
         InitializeComponent()
         mCurrent = Me

@@ -2,27 +2,38 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports CalviTor.RealWeather.Client.WindowsUi.Ui.Forms
 Imports CalviTor.RealWeather.Library.Client.Environment
+Imports CalviTor.RealWeather.Library.Client.Licensing
 Imports CalviTor.RealWeather.Library.Common.Environment
 Imports CalviTor.RealWeather.Tests.Common
 
 Namespace Client
 
     ''' <summary>
-    ''' The client program as its start leaves it: the configuration shipped with it, loaded from a
-    ''' scratch working folder, and the main window shown (its Shown event takes the arguments).
+    ''' The client program as its start leaves it: the data files shipped with it in a
+    ''' scratch working folder, its configuration and licence loaded, and the main window shown (its Shown event takes the arguments).
     ''' </summary>
     Friend NotInheritable Class ClientHost
         Implements IDisposable
 
         Public ReadOnly Window As MainForm
 
-        Public Sub New(ParamArray pArguments As String())
+        ''' <summary>
+        ''' pSetUp runs once the configuration is loaded, before the window shows.
+        ''' </summary>
+        Public Sub New(Optional pArguments As String() = Nothing, Optional pSetUp As Action = Nothing)
+            Dim lVersion As Version = GetType(MainForm).Assembly.GetName.Version
+            CommonConfiguration.Version = lVersion.Major & "." & lVersion.Minor & "." & lVersion.Build.ToString("000")
             CommonConfiguration.WorkingPath = NewFolder()
-            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DataFiles", "Configuration.xml"), ConfigurationFile)
+            For Each lFile As String In {"Configuration.xml", "Localization.xml"}
+                File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DataFiles", lFile), Path.Combine(CommonConfiguration.DataPath, lFile))
+            Next
             MainForm.InitializeConfiguration()
             CommonConfiguration.IsRuntime = True
+            License.CheckLicenseFile()
+            License.Load()
             ClientConfiguration.Arguments.Clear()
-            ClientConfiguration.Arguments.AddRange(pArguments)
+            If pArguments IsNot Nothing Then ClientConfiguration.Arguments.AddRange(pArguments)
+            If pSetUp IsNot Nothing Then pSetUp()
             Window = New MainForm()
             Window.Show()
             Application.DoEvents()

@@ -21,9 +21,11 @@ Public Class Fs9SettingsPanel
 
     Sub New()
         ' 96 DPI is the 100% baseline, so 120 DPI gives a factor of 1.25. The factors are set
-        ' before InitializeComponent so they are ready before any page is laid out.
-        _scalingFactorWidth = CreateGraphics.DpiX / 96
-        _scalingFactorHeight = CreateGraphics.DpiY / 96
+        ' before InitializeComponent so they are ready before any page is laid out. The screen's
+        ' DPI is read: the panel's own handle made here, before it has a parent, is never shown
+        ' under Mono.
+        _scalingFactorWidth = Graphics.FromHwnd(IntPtr.Zero).DpiX / 96
+        _scalingFactorHeight = Graphics.FromHwnd(IntPtr.Zero).DpiY / 96
         '-- This call is required by the designer.
         InitializeComponent()
     End Sub
