@@ -18,6 +18,9 @@ Namespace Common
             lCollection.Situations(0)(1).TurbulenceEffect = New TurbulenceEffect With {.FromAltitude = 1000, .ToAltitude = 9000, .DirectionType = "degrees"}
             lCollection.Save(Path.Combine(_Folder, "collection.xml"))
 
+            ' Callbacks that other tests registered (the program's export) write into the data folder.
+            CommonConfiguration.WorkingPath = _Folder
+            Directory.CreateDirectory(CommonConfiguration.DataPath)
             Dim lLoaded As WeatherCollection = Nothing
             WeatherCollection.RegisterCallback(Sub(pCollection) lLoaded = pCollection)
             Dim lCollection2 = WeatherCollection.Load(Path.Combine(_Folder, "collection.xml"))
