@@ -27,6 +27,9 @@ Namespace Client
             For Each lFile As String In {"Configuration.xml", "Localization.xml"}
                 File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DataFiles", lFile), Path.Combine(CommonConfiguration.DataPath, lFile))
             Next
+            ' As at a first start: an empty list in the file keeps the value other tests left.
+            Fs9EngineConfiguration.SecondaryNetworkBridges = Nothing
+            EspEngineConfiguration.SecondaryNetworkBridges = Nothing
             MainForm.InitializeConfiguration()
             CommonConfiguration.IsRuntime = True
             License.CheckLicenseFile()

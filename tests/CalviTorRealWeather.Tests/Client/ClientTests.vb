@@ -134,7 +134,7 @@ Namespace Client
 
         <Fact>
         Public Sub FiveArgumentsStartTheEngineThroughANetworkBridge()
-            Using lBridge As New StandInBridge,
+            Using lBridge As New StandInBridge, lDialogs As New Dialogs,
                   lHost As New ClientHost({"Fs9", "FileMode", "", "20", "True"}, Sub()
                                                                                   SaveLastCollection()
                                                                                   Fs9EngineConfiguration.UseNetworkBridge = True
