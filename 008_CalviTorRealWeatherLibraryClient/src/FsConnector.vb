@@ -64,7 +64,7 @@ Public Class ConnectionException
     Inherits Exception
 
     Public Sub New(pInnerException As Exception)
-        MyBase.New(ResourceStrings.LookupString(18370), pInnerException)
+        MyBase.New(ResourceStrings.Lookup(18370), pInnerException)
     End Sub
 End Class
 
@@ -85,7 +85,7 @@ Public Class CommunicationException
     Inherits Exception
 
     Public Sub New(pInnerException As Exception)
-        MyBase.New(ResourceStrings.LookupString(17419), pInnerException)
+        MyBase.New(ResourceStrings.Lookup(17419), pInnerException)
     End Sub
 End Class
 
@@ -103,7 +103,7 @@ Public Class TimeOutException
     Inherits Exception
 
     Public Sub New(pInnerException As Exception)
-        MyBase.New(ResourceStrings.LookupString(17487), pInnerException)
+        MyBase.New(ResourceStrings.Lookup(17487), pInnerException)
     End Sub
 End Class
 
