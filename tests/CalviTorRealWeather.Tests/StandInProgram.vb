@@ -24,13 +24,19 @@ Friend MustInherit Class StandInProgram
     End Sub
 
     Protected Shared Function StubDll(pStub As String) As String
+        Return BuiltFile(Path.Combine("stubs", pStub, "bin", "Debug", "net10.0", pStub & ".dll"))
+    End Function
+
+    ''' <summary>
+    ''' A file the solution's build wrote, by its path in the repository.
+    ''' </summary>
+    Friend Shared Function BuiltFile(pRelativePath As String) As String
         Dim lFolder As String = AppDomain.CurrentDomain.BaseDirectory
         Do While lFolder IsNot Nothing
-            Dim lDll As String = Path.Combine(lFolder, "stubs", pStub, "bin", "Debug", "net10.0", pStub & ".dll")
-            If File.Exists(lDll) Then Return lDll
+            If File.Exists(Path.Combine(lFolder, pRelativePath)) Then Return Path.Combine(lFolder, pRelativePath)
             lFolder = Path.GetDirectoryName(lFolder.TrimEnd(Path.DirectorySeparatorChar))
         Loop
-        Throw New FileNotFoundException("The " & pStub & " stand-in is not built: dotnet build stubs/" & pStub)
+        Throw New FileNotFoundException(pRelativePath & " is not built: dotnet build CalviTorRealWeather.sln")
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

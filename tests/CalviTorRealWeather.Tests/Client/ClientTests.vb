@@ -238,15 +238,25 @@ Namespace Client
 
         <Fact>
         Public Sub UpdateCheckDownloadsTheNewerVersionAndStartsItsSetup()
-            Using lServices As New StandInServices, lHost As New ClientHost, lDialogs As New Dialogs(DialogResult.Yes)
-                ClientConfiguration.OnlineUpdateUrls = WebApiSupporter.GetProductProperty("OnlineUpdateUrls", "").Split(";"c)
-                lHost.Window.CheckForUpdatesItem.PerformClick()
+            If ChildTestRun.Branch = "update" Then
+                Using lHost As New ClientHost, lDialogs As New Dialogs(DialogResult.Yes)
+                    ClientConfiguration.OnlineUpdateUrls = WebApiSupporter.GetProductProperty("OnlineUpdateUrls", "").Split(";"c)
+                    lHost.Window.CheckForUpdatesItem.PerformClick()
+                End Using
+                Return
+            End If
+
+            ' The program ends once the setup is started, so the check runs in a child test run. The update
+            ' setup's stand-in prints and records its two arguments.
+            Using lServices As New StandInServices, lChild As Process = ChildTestRun.Start(GetType(ClientTests), NameOf(UpdateCheckDownloadsTheNewerVersionAndStartsItsSetup), "update")
+                Dim lOutput As String() = lChild.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                lChild.WaitForExit()
+                Assert.Equal(0, lChild.ExitCode)
+                Assert.DoesNotContain(lOutput, Function(q) q.Contains("Total:"))
+                Dim lFolder As String = lOutput.Single(Function(q) q.StartsWith("folder=")).Substring("folder=".Length)
+                Assert.Equal({"language=en", "folder=" & lFolder}, File.ReadAllLines(Path.Combine(lFolder, "UpdateSetup.txt")))
                 Assert.Equal(File.ReadAllBytes(StandInServices.DataFile(Path.Combine("www", "updates", "CalviTorRealWeatherSetup.exe"))),
-                             File.ReadAllBytes(Path.Combine(CommonConfiguration.DataPath, "Setup.exe")))
-                ' The stand-in's update file is no program, so its start fails.
-                Assert.Equal(2, lDialogs.Texts.Count)
-                Assert.Equal("Version 1.9.000 is available. Do you wish to download and install it now?", lDialogs.Texts(0))
-                Assert.StartsWith("An error has occured: ", lDialogs.Texts(1))
+                             File.ReadAllBytes(Path.Combine(lFolder, "DataFiles", "Setup.exe")))
             End Using
         End Sub
 

@@ -25,7 +25,7 @@ Namespace Common
         Private Function WriteProfile() As Profile
             File.WriteAllText(Path.Combine(_Folder, "profile.xml"),
                 "<profile><ascent><e altitude='45000' tas='150' vs='1500'/></ascent><descent><e altitude='45000' tas='200'/></descent>" &
-                "<return><e altitude='45000' tas='180' vs='1500'/></return></profile>")
+                "<return><e altitude='45000' tas='180' vs='-1500'/></return></profile>")
             Return New Profile(Path.Combine(_Folder, "profile.xml"))
         End Function
 

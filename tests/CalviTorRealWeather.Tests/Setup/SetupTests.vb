@@ -14,11 +14,14 @@ Namespace Setup
     ''' </summary>
     Public Class SetupTests
 
-        Private ReadOnly _Target As String = Path.Combine(Path.GetTempPath(), "crw-setup-" & Guid.NewGuid().ToString("N"))
+        ' A child test run installs into its parent's folder.
+        Private ReadOnly _Target As String = If(System.Environment.GetEnvironmentVariable("CRW_SETUP_TARGET"),
+                                                Path.Combine(Path.GetTempPath(), "crw-setup-" & Guid.NewGuid().ToString("N")))
         Private ReadOnly _Desktop As String = _Target & "-desktop"
 
         Public Sub New()
             Dim lFiles As String = Path.Combine(SetupConfiguration.SetupPath, "Files")
+            If Directory.Exists(lFiles) Then Directory.Delete(lFiles, True)
             Directory.CreateDirectory(Path.Combine(lFiles, "DataFiles"))
             File.WriteAllText(Path.Combine(lFiles, "Readme.txt"), "new")
             File.WriteAllText(Path.Combine(lFiles, "DataFiles", "Localization.xml"), "<texts/>")
@@ -50,6 +53,60 @@ Namespace Setup
 
         <Fact>
         Public Sub FreshInstallInEnglish()
+            If ChildTestRun.Branch = "install" Then
+                InstallTheClientInEnglish()
+                Return
+            End If
+
+            ' The finish page ends the setup's process, so the install runs in a child test run.
+            System.Environment.SetEnvironmentVariable("CRW_SETUP_TARGET", _Target)
+            Try
+                Using lChild As Process = ChildTestRun.Start(GetType(SetupTests), NameOf(FreshInstallInEnglish), "install")
+                    Assert.True(lChild.WaitForExit(120000))
+                    Assert.Equal(0, lChild.ExitCode)
+                End Using
+                Dim lShortcut As String = File.ReadAllText(Path.Combine(_Desktop, "CalviTor Real Weather (X-Plane 11 Edition).lnk"))
+                Assert.Contains("Exec=" & _Target & "\CalviTor Real Weather.exe", lShortcut)
+                Assert.Contains("Path=" & _Target & vbLf, lShortcut)
+                ' The installed client runs from its folder: its start writes the licence file there.
+                Dim lEnd As Date = Now.AddSeconds(60)
+                Do Until File.Exists(Path.Combine(_Target, "DataFiles", "License.xml")) OrElse Now > lEnd
+                    Threading.Thread.Sleep(100)
+                Loop
+                Assert.True(File.Exists(Path.Combine(_Target, "DataFiles", "License.xml")))
+                Assert.NotEmpty(InstalledClients())
+            Finally
+                System.Environment.SetEnvironmentVariable("CRW_SETUP_TARGET", Nothing)
+                For Each lClient As Process In InstalledClients()
+                    lClient.Kill()
+                Next
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' The running processes of the installed client. Mono names the programs it starts "mono-sgen", so they are
+        ''' known by the install folder on their command line.
+        ''' </summary>
+        Private Function InstalledClients() As List(Of Process)
+            Dim lClients As New List(Of Process)
+            For Each lProcess As Process In Process.GetProcesses()
+                Try
+                    If File.ReadAllText("/proc/" & lProcess.Id & "/cmdline").Contains(_Target) Then lClients.Add(lProcess)
+                Catch ex As IOException
+                End Try
+            Next
+            Return lClients
+        End Function
+
+        ''' <summary>
+        ''' The child branch of FreshInstallInEnglish: installs the client's build output and ends at the finish page.
+        ''' </summary>
+        Private Sub InstallTheClientInEnglish()
+            Dim lClient As String = Path.GetDirectoryName(StandInProgram.BuiltFile(Path.Combine("006_CalviTorRealWeatherClientWindows", "src", "bin", "Debug", "net48", "CalviTor Real Weather.exe")))
+            For Each lFile As String In Directory.GetFiles(lClient, "*", SearchOption.AllDirectories)
+                File.Copy(lFile, Path.Combine(SetupConfiguration.SetupPath, "Files", lFile.Substring(lClient.Length + 1)), True)
+            Next
+            File.Delete(Path.Combine(SetupConfiguration.SetupPath, "Files", "DataFiles", "License.xml"))
             Dim lForm As MainForm = StartSetup()
             Try
                 Assert.True(lForm.LanguagePnl.Visible)
@@ -72,13 +129,11 @@ Namespace Setup
                 Assert.True(lForm.FinishedPnl.Visible)
                 Assert.Equal("new", File.ReadAllText(Path.Combine(_Target, "Readme.txt")))
                 Assert.True(File.Exists(Path.Combine(_Target, "DataFiles", "Localization.xml")))
-                Assert.Equal(2, lForm.InstallPnl.InstallProgressBar.Value)
+                Assert.Equal(Directory.GetFiles(Path.Combine(SetupConfiguration.SetupPath, "Files"), "*", SearchOption.AllDirectories).Length,
+                             lForm.InstallPnl.InstallProgressBar.Value)
 
-                ' The shortcut is made, then the installed client is started; it is not in the Files here.
-                Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() Click(lForm.FinishedPnl.FinishHlk))
-                Dim lShortcut As String = File.ReadAllText(Path.Combine(_Desktop, "CalviTor Real Weather (X-Plane 11 Edition).lnk"))
-                Assert.Contains("Exec=" & _Target & "\CalviTor Real Weather.exe", lShortcut)
-                Assert.Contains("Path=" & _Target & vbLf, lShortcut)
+                ' The shortcut is made, the installed client started, and the setup ends.
+                Click(lForm.FinishedPnl.FinishHlk)
             Finally
                 lForm.Dispose()
             End Try
@@ -110,17 +165,13 @@ Namespace Setup
 
         <Fact>
         Public Sub QuitFromTheFirstPageEndsTheSetup()
-            If System.Environment.GetEnvironmentVariable("CRW_SETUP_CHILD") = "quit" Then
+            If ChildTestRun.Branch = "quit" Then
                 ' In the child process: the click ends the process before the runner can report.
                 Click(StartSetup().LanguagePnl.QuitHlk)
                 Return
             End If
 
-            Dim lInfo As New ProcessStartInfo("mono", String.Format("""{0}"" ""{1}"" -noshadow -method ""{2}.QuitFromTheFirstPageEndsTheSetup""",
-                System.Environment.GetCommandLineArgs()(0), GetType(SetupTests).Assembly.Location, GetType(SetupTests).FullName)) With {
-                .UseShellExecute = False, .RedirectStandardOutput = True}
-            lInfo.EnvironmentVariables("CRW_SETUP_CHILD") = "quit"
-            Using lChild As Process = Process.Start(lInfo)
+            Using lChild As Process = ChildTestRun.Start(GetType(SetupTests), NameOf(QuitFromTheFirstPageEndsTheSetup), "quit")
                 Dim lOutput As String = lChild.StandardOutput.ReadToEnd()
                 lChild.WaitForExit()
                 Assert.Equal(0, lChild.ExitCode)

@@ -38,7 +38,7 @@ Public Class FinishedPanel
                                                MainForm.InstallationPath, MainForm.InstallationPath + "\CalviTor Real Weather.exe")
         End If
         If StartFld.Checked Then
-            Dim startInformation As New ProcessStartInfo(MainForm.InstallationPath + "\CalviTor Real Weather.exe")
+            Dim startInformation As New ProcessStartInfo(IO.Path.Combine(MainForm.InstallationPath, "CalviTor Real Weather.exe"))
             ' Starts the program from its install folder instead of the installer's working
             ' directory.
             startInformation.WorkingDirectory = MainForm.InstallationPath
