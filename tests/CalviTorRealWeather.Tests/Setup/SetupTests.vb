@@ -5,6 +5,7 @@ Imports Microsoft.VisualBasic.ApplicationServices
 Imports SetupMy = CalviTor.RealWeather.Setup.Ui.My
 Imports SetupConfiguration = CalviTor.RealWeather.Setup.Environment.CommonConfiguration
 Imports CalviTor.RealWeather.Setup.Ui.Forms
+Imports CalviTor.RealWeather.Tests.Client
 
 Namespace Setup
 
@@ -69,11 +70,7 @@ Namespace Setup
                 Assert.Contains("Exec=" & _Target & "\CalviTor Real Weather.exe", lShortcut)
                 Assert.Contains("Path=" & _Target & vbLf, lShortcut)
                 ' The installed client runs from its folder: its start writes the licence file there.
-                Dim lEnd As Date = Now.AddSeconds(60)
-                Do Until File.Exists(Path.Combine(_Target, "DataFiles", "License.xml")) OrElse Now > lEnd
-                    Threading.Thread.Sleep(100)
-                Loop
-                Assert.True(File.Exists(Path.Combine(_Target, "DataFiles", "License.xml")))
+                Assert.True(ClientHost.WaitUntil(Function() File.Exists(Path.Combine(_Target, "DataFiles", "License.xml"))))
                 Assert.NotEmpty(InstalledClients())
             Finally
                 System.Environment.SetEnvironmentVariable("CRW_SETUP_TARGET", Nothing)
