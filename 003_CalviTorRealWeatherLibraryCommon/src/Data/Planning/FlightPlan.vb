@@ -258,7 +258,7 @@ Namespace Data.Planning
         ' Uses the station elevation only when aCounter is 3 or less after the lookup; otherwise
         ' the altitude stays 0.
         If aCounter <= 3 Then
-          aWaypoint.Altitude = aWeatherSituation.Station.Elevation
+          aWaypoint.Altitude = Convert.ToInt32(aWeatherSituation.Station.Elevation * 3.2808399D)
         End If
         ' OriginalAltitude is kept equal to Altitude, because ApplyProfile resets every waypoint
         ' to it.
@@ -272,7 +272,7 @@ Namespace Data.Planning
         aWaypoint.Altitude = 0
         aWaypoint.OriginalAltitude = 0
         If aCounter <= 3 Then
-          aWaypoint.Altitude = aWeatherSituation.Station.Elevation
+          aWaypoint.Altitude = Convert.ToInt32(aWeatherSituation.Station.Elevation * 3.2808399D)
         End If
         aWaypoint.OriginalAltitude = aWaypoint.Altitude
       End If
@@ -427,10 +427,10 @@ Namespace Data.Planning
       Next
 
       ' Enter the departure and destination waypoints
-      If aDepWaypoint IsNot Nothing AndAlso aFlightPlan.Waypoints.First.Name <> aDepWaypoint.Name Then
+      If aDepWaypoint IsNot Nothing AndAlso (aFlightPlan.Waypoints.Count = 0 OrElse aFlightPlan.Waypoints.First.Name <> aDepWaypoint.Name) Then
         aFlightPlan.Waypoints.Insert(0, aDepWaypoint)
       End If
-      If aArrWaypoint IsNot Nothing AndAlso aFlightPlan.Waypoints.Last.Name <> aArrWaypoint.Name Then
+      If aArrWaypoint IsNot Nothing AndAlso (aFlightPlan.Waypoints.Count = 0 OrElse aFlightPlan.Waypoints.Last.Name <> aArrWaypoint.Name) Then
         aFlightPlan.Waypoints.Add(aArrWaypoint)
       End If
 
@@ -1586,9 +1586,9 @@ Namespace Data.Planning
 
               ' Get the wind information
               aData = aWeatherPoint.LinkedSituation.GetWind(aLevel)
-              ' Direction and speed are padded to three digits. The temperature after "/M" is
-              ' written exactly as it is returned, including any sign.
-              aLine = aLine & "/" & aData.Direction.ToString("000") & "/" & aData.Speed.ToString("000") & "/M" & aWeatherPoint.LinkedSituation.GetTemperature(aLevel).ToString & f1("25368")
+              ' Direction and speed are padded to three digits. The temperature is written
+              ' without sign, preceded by "M" when it is below zero.
+              aLine = aLine & "/" & aData.Direction.ToString("000") & "/" & aData.Speed.ToString("000") & "/" & IIf(aWeatherPoint.LinkedSituation.GetTemperature(aLevel) < 0, "M", "") & System.Math.Abs(aWeatherPoint.LinkedSituation.GetTemperature(aLevel)).ToString & f1("25368")
             Next
 
             If aBuilder.Length > 0 Then
