@@ -149,10 +149,9 @@ Public Class TurbulenceEffect
 
                 ' A sector that crosses north is unwrapped, so 300 to 60 becomes 300 to 420.
                 If rTo < rFrom Then rTo += 360
-                ' Next excludes its upper bound, so 300 to 420 draws 300 to 418. When
-                ' DirectionFrom equals DirectionTo, the lower bound exceeds the upper and Next
-                ' throws.
-                Return CInt(GeographicalSupporter.GetCourse(InternalRandom.Next(rFrom, rTo - 1)))
+                ' Next excludes its upper bound, hence the +1, so 300 to 420 draws 300 to 420. When
+                ' DirectionFrom equals DirectionTo, that single direction is returned.
+                Return CInt(GeographicalSupporter.GetCourse(InternalRandom.Next(rFrom, rTo + 1)))
             Case Else
                 Return pDirection
         End Select
@@ -167,11 +166,11 @@ Public Class TurbulenceEffect
     End Sub
 
     ''' <summary>
-    ''' DirectionChangeDuration is applied as seconds here. With 0, a change is due as soon as the
+    ''' DirectionChangeDuration is applied as minutes here. With 0, a change is due as soon as the
     ''' clock moves past the last one.
     ''' </summary>
     Public Function IsDirectionChangeDue() As Boolean
-        Return Now > mLastDirectionChange.AddSeconds(DirectionChangeDuration)
+        Return Now > mLastDirectionChange.AddMinutes(DirectionChangeDuration)
     End Function
 
 #End Region
