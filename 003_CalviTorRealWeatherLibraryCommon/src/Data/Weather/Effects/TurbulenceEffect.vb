@@ -242,7 +242,7 @@ Public Class TurbulenceEffect
                 ' covers the arc through north rather than the long way round. Results above 359
                 ' go through GetCourse.
                 If ([to] < from) Then [to] += 360
-                Return CInt(Supporters.GeographicalSupporter.GetCourse(Me.RandomGenerator.Next(from, [to] - 1)))
+                Return CInt(Supporters.GeographicalSupporter.GetCourse(Me.RandomGenerator.Next(from, [to] + 1)))
             Case Else
                 Return (pDirection)
         End Select
