@@ -99,16 +99,18 @@ Namespace Data.Weather.Phenomena
 #Region " Support Methods (S11n) "
 
   ''' <summary>
-  ''' CByte throws unless Sd is between 0 and 255.
+  ''' Sd is read as a Short, so any stored WindSpeed, including the unset value, is restored.
   ''' </summary>
   Friend Shared Function FromDOM(ByVal pXmlElement As Xml.XmlElement) As WindTemperatureLayer
-   Return New WindTemperatureLayer( _
+   Dim tLayer As New WindTemperatureLayer( _
                                    Convert.ToInt32(pXmlElement.GetAttribute("Al")), _
                                    Convert.ToInt16(pXmlElement.GetAttribute("Te")), _
                                    Convert.ToInt16(pXmlElement.GetAttribute("Ds")), _
-                                   CByte(Convert.ToInt16(pXmlElement.GetAttribute("Sd"))), _
+                                   CByte(0), _
                                    CType(Convert.ToByte(pXmlElement.GetAttribute("Ts")), PhenomenonStrength) _
                                   )
+   tLayer.WindSpeed = Convert.ToInt16(pXmlElement.GetAttribute("Sd"))
+   Return tLayer
   End Function
 
   ''' <summary>
