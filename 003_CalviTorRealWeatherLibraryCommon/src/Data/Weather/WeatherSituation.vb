@@ -352,7 +352,7 @@ Namespace Data.Weather
 
 
       'station
-      If pIncludeStation = False Then
+      If pIncludeStation = True Then
         _MetarString.Append(Me.Station.Code)
         _MetarString.Append(Space(1))
 
@@ -382,10 +382,11 @@ Namespace Data.Weather
       'Visibility
       If (Me.Visibility >= 9999) Then
         If pUseMiles Then
-          _MetarString.Append((Me.Visibility / 1000).ToString("00") + "SM")
+          _MetarString.Append((Me.Visibility / 1609.344).ToString("00") + "SM")
         Else
           _MetarString.Append("CAVOK")
         End If
+        _MetarString.Append(Space(1))
 
       Else
         _MetarString.Append(Me.Visibility.ToString("0000"))
@@ -498,6 +499,7 @@ Namespace Data.Weather
       ' Also written when layers exist but the filter above removed all of them.
       If _HasClouds = False Then
         _MetarString.Append("NSC")
+        _MetarString.Append(Space(1))
       End If
 
       ' A negative value gets an M prefix and is written without its sign, so -3 becomes M03.
@@ -644,6 +646,9 @@ Namespace Data.Weather
         .WindHasVariableDirection = Me.WindHasVariableDirection
         .WindVariableDirectionFrom = Me.WindVariableDirectionFrom
         .WindVariableDirectionTo = Me.WindVariableDirectionTo
+        .WindHasGusts = Me.WindHasGusts
+        .WindGustSpeed = Me.WindGustSpeed
+        .WindTurbulenceStrength = Me.WindTurbulenceStrength
 
         'Visibility
         .Visibility = Me.Visibility
@@ -659,6 +664,9 @@ Namespace Data.Weather
 
         'Pressure
         .Pressure = Me.Pressure
+
+        'Turbulence
+        .TurbulenceEffect = Me.TurbulenceEffect
 
         'Clouds
         For Each _CurrentLayer As CloudLayer In Me.CloudLayers
