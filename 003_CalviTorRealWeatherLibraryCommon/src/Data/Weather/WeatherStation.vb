@@ -430,7 +430,7 @@ Namespace Data.Weather
 
                     Select Case Asc(pCurrent.Substring(1, 1))
                         Case Asc(":")
-                            Return "A" & pCurrent.First() & "0"
+                            Return "A" & pCurrent.First() & "A0"
                         Case Asc("[")
                             ' The middle character also wrapped, so the carry moves into the first
                             ' character: "A1ZZ" gives "A200".
