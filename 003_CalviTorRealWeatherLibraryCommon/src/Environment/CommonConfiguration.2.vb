@@ -9,20 +9,25 @@ Namespace Environment
     Public Class CommonConfiguration
 
         Private Shared __Dictionary As Dictionary(Of String, String) = Nothing
+        Private Shared ReadOnly __DictionaryLock As New Object
 
         Private Shared ReadOnly Property _Dictionary As Dictionary(Of String, String)
             Get
 
                 ' Loaded once on first use from DataPath. The field is assigned before loading, so
                 ' if the load fails it is not retried until ClearDictionary.
-                If __Dictionary Is Nothing Then
+                SyncLock __DictionaryLock
 
-                    __Dictionary = New Dictionary(Of String, String)
-                    LoadLanguageDictionary(DataPath & "langcodes.xml")
+                    If __Dictionary Is Nothing Then
 
-                End If
+                        __Dictionary = New Dictionary(Of String, String)
+                        LoadLanguageDictionary(DataPath & "langcodes.xml")
 
-                Return __Dictionary
+                    End If
+
+                    Return __Dictionary
+
+                End SyncLock
 
             End Get
         End Property
@@ -180,7 +185,7 @@ Namespace Environment
 
                         .SetAttribute("Timestamp", Now.ToString("yyyy-MM-dd HH:mm:ss.fff"))
                         .SetAttribute("ThreadName", GetThreadName())
-                        .SetAttribute("Level", "交易")
+                        .SetAttribute("Level", "错误")
                         .SetAttribute("Category", pCategory)
                         .SetAttribute("Message", pMessage)
 
