@@ -5,7 +5,7 @@ Public Class FileSystemSupporter
   ''' Gets the path of a file.
   ''' </summary>
   Public Shared Function GetPath(pFilePath As String)
-    Return pFilePath.Substring(0, pFilePath.LastIndexOf("\"))
+    Return pFilePath.Substring(0, Math.Max(0, pFilePath.LastIndexOf("\")))
   End Function
 
   ''' <summary>
@@ -16,7 +16,7 @@ Public Class FileSystemSupporter
     If result.Contains("\") Then
       result = result.Substring(result.LastIndexOf("\") + 1)
     End If
-    If Not pIncludeExtension Then
+    If Not pIncludeExtension AndAlso result.Contains(".") Then
       result = result.Substring(0, result.LastIndexOf("."))
     End If
     Return result
