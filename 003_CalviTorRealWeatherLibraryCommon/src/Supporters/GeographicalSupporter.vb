@@ -34,7 +34,6 @@ Public Class GeographicalSupporter
   Public Shared Function GetMaxDegreeDifference(pLocation1 As ILocation, pLocation2 As ILocation) As Single
     Dim degreeLatitude As Single = Math.Abs((pLocation1.Latitude + 90) - (pLocation2.Latitude + 90))
     Dim degreeLongitude As Single = Math.Abs((pLocation1.Longitude + 180) - (pLocation2.Longitude + 180))
-    If degreeLatitude > 90 Then degreeLatitude = 180 - degreeLatitude
     If degreeLongitude > 180 Then degreeLongitude = 360 - degreeLongitude
     Dim degree As Single
     If degreeLatitude > degreeLongitude Then
