@@ -22,6 +22,7 @@ Public Class GraphicsSupporter
     lGraphics.TranslateTransform(CSng(-pImage.Width / 2), CSng(-pImage.Height / 2))
 
     lGraphics.DrawImage(pImage, 0, 0)
+    lGraphics.Dispose()
 
     Return lReturnValue
   End Function
