@@ -8,7 +8,7 @@ Public Class MathematicalSupporter
   ''' <param name="pDecimalSeparator">The decimal separator used by the string.</param>
   ''' <param name="pThousandsSeparator">The thousands separator.</param>
   Public Shared Function ConvertToDecimal(ByVal pString As String, ByVal pDecimalSeparator As String, ByVal pThousandsSeparator As String) As Decimal
-    Return Convert.ToDecimal(pString.Replace(pDecimalSeparator, ".").Replace(pThousandsSeparator, Globalization.NumberFormatInfo.CurrentInfo.NumberGroupSeparator).Replace(".", Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator))
+    Return Convert.ToDecimal(pString.Replace(pThousandsSeparator, "").Replace(pDecimalSeparator, Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator))
   End Function
 
   Public Shared Function GetMaximum(ParamArray pValues() As Single) As Single
