@@ -67,8 +67,11 @@ Namespace Supporters
             _FtpRequest.Timeout = Int32.MaxValue
 
             Dim _FtpStream As Stream = _FtpRequest.GetRequestStream
-            _FtpStream.Write(_FileBuffer, 0, _FileBuffer.Length)
-            _FtpStream.Close()
+            Try
+                _FtpStream.Write(_FileBuffer, 0, _FileBuffer.Length)
+            Finally
+                _FtpStream.Close()
+            End Try
 
             Dim _FtpResponse As FtpWebResponse = _FtpRequest.GetResponse
             _FtpResponse.Close()
@@ -90,19 +93,20 @@ Namespace Supporters
                                             , ByVal pRetries As Byte, Optional ByVal pStatusDelegate As UpdateDownloadStatus = Nothing) As Byte()
             HttpDownload = Nothing
 
+            Dim _Errors As New List(Of Exception)
+
             ' Each address is tried once, in order, and the first success is returned.
             For Each _Url As String In pUrls
                 Try
                     HttpDownload = GetHtmlDownload(_Url, pTimeOut, pStatusDelegate)
                     Return HttpDownload
                 Catch ex As Exception
-
+                    _Errors.Add(ex)
                 End Try
             Next
 
-            ' The exception names only the first address and has no inner exception. An empty
-            ' sequence fails here with a NullReferenceException instead.
-            Throw New DownloadFailedException(pUrls(0).ToString, Nothing)
+            ' The exception names every address and carries each address's error as its cause.
+            Throw New DownloadFailedException(String.Join(", ", pUrls), New AggregateException(_Errors))
         End Function
 
         Public Shared Function HttpDownload(ByVal pUrl As String, ByVal pTimeOut As Integer _
