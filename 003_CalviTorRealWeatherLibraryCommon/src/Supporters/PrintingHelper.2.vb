@@ -120,6 +120,9 @@ Public Class PrintingHelper
 
         ' The footer sits below the bottom margin line, one header-font height lower.
         pPrintPageEventArgs.Graphics.DrawString(ResourceStrings.Lookup(32696) & currentPageNumber.ToString(), headerFont, Brushes.Black, CSng(pPrintPageEventArgs.PageBounds.Width / 2 - pPrintPageEventArgs.Graphics.MeasureString(ResourceStrings.Lookup(32696) & currentPageNumber.ToString(), headerFont).Width / 2), pPrintPageEventArgs.PageBounds.Height - X + headerFont.Height)
+        titleFont.Dispose()
+        subTitleFont.Dispose()
+        headerFont.Dispose()
     End Sub
 
     Private Shared Property _Lines As IEnumerable(Of String) = Nothing
