@@ -107,6 +107,9 @@ Namespace Supporters
             ' The footer sits below the bottom margin, at page height minus 70 plus the header
             ' font height.
             ee.Graphics.DrawString("Seite " + CurrentPage.ToString, PrintingFontHeader, Brushes.Black, (ee.PageBounds.Width / 2) - (ee.Graphics.MeasureString("Seite " + CurrentPage.ToString, PrintingFontHeader).Width / 2), ee.PageBounds.Height - Indentation + PrintingFontHeader.Height)
+            PrintingFontTitle.Dispose()
+            PrintingFontSubTitle.Dispose()
+            PrintingFontHeader.Dispose()
         End Sub
 
     End Class
