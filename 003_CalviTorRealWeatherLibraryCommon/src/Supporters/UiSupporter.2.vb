@@ -20,6 +20,7 @@ Public Class UiSupporter
         ' form compounds the scaling.
         factor_x = g.DpiX / 96.0!
         factor_y = g.DpiY / 96.0!
+        g.Dispose()
 
         If factor_x = 1 AndAlso factor_y = 1 Then Exit Sub
 
