@@ -17,6 +17,7 @@ Namespace Supporters
             Dim g As System.Drawing.Graphics = pForm.CreateGraphics()
             fltScaleX = New Decimal(g.DpiX / 96)
             fltScaleY = New Decimal(g.DpiY / 96)
+            g.Dispose()
             If fltScaleX = Decimal.One AndAlso fltScaleY = Decimal.One Then Exit Sub
             formWidth = New Decimal(pForm.Width)
             formHeight = New Decimal(pForm.Height)
