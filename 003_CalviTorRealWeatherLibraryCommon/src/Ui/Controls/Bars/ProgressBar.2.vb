@@ -100,6 +100,7 @@ Public Class ProgressBar
 
         'Balken zeichnen.
         pGraphics.FillRectangle(qBrush, 0, 0, mEnd, Me.ClientRectangle.Height)
+        qBrush.Dispose()
 
         'Den Rahmen um den Balken zeichnen.
         pGraphics.DrawRectangle(Pens.Silver, 0, 0, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
