@@ -54,6 +54,7 @@ Public Class ProgressBar
         mWidth = CSng((Me.ClientRectangle.Width / 100) * mWidthPercent)
 
         pGraphics.FillRectangle(mBrush, 0.0F, 0.0F, mWidth, CSng(Me.ClientRectangle.Height))
+        mBrush.Dispose()
 
 
         ' Minus one because DrawRectangle covers width + 1 pixels.
