@@ -101,7 +101,7 @@ Public Class WeatherMap
             Dim qH As Single = .Height
             Dim qImg As Bitmap = Nothing
 
-            pGraphics.DrawImage(qImg, 0, 0, qW, qH)
+            If Not qImg Is Nothing Then pGraphics.DrawImage(qImg, 0, 0, qW, qH)
         End With
 
         'iconen vorbereiten
@@ -136,7 +136,7 @@ Public Class WeatherMap
                 qY = qY - qIconHH
 
                 'icon zeichnen
-                pGraphics.DrawImage(cIcons(qIcon - 1), qX, qY, qIconW, qIconH)
+                If qIcon <= cIcons.Count Then pGraphics.DrawImage(cIcons(qIcon - 1), qX, qY, qIconW, qIconH)
 
             End If 'qIcon <> 0
 
