@@ -105,6 +105,12 @@ Public Class FsxConnector
             Me.IsConnected = True
         Catch exception As System.Exception
             MyBase.HandleException(exception, False)
+            If Me.PrimaryNetworkBridgeClient Is Nothing Then
+                If simConnectInstance IsNot Nothing Then simConnectInstance.Dispose()
+                simConnectInstance = Nothing
+                If messageDispatcherForm IsNot Nothing Then messageDispatcherForm.Dispose()
+                messageDispatcherForm = Nothing
+            End If
             ' Any failure is passed to HandleException and then rethrown as a
             ' ConnectionException. In that case IsConnected is never set to True.
             Throw New CalviTor.RealWeather.Library.Client.Connectors.FsConnector.ConnectionException(exception)
@@ -393,6 +399,7 @@ Public Class FsxConnector
 
                 Return extendedMetarStrings.ToArray
             Else
+                SyncLock simConnectInstance
                 While (True)
                     ' Each pass clears the result and the ready flag before requesting again.
                     ' Without this, a late reply from an earlier request could be taken as the
@@ -443,6 +450,7 @@ Public Class FsxConnector
                         Exit While
                     End If
                 End While
+                End SyncLock
 
                 extendedMetarStrings.Add(extendedMetarString)
 
@@ -499,10 +507,10 @@ Public Class FsxConnector
             If Me.PrimaryNetworkBridgeClient IsNot Nothing Then
                 Me.PrimaryNetworkBridgeClient.Esp_AddMenuItem(pKey, pText)
             Else
-                ' Event ids are taken from the current count of registered items, so they run
-                ' 0, 1, 2 and so on in the order items are added. OnRecvEvent maps a clicked
-                ' id back to its key through this value.
-                menuItem = CType(Me.MenuItemsByEventId.Count, MenuItem)
+                ' Event ids start from the current count of registered items and skip any id
+                ' still in use, so they run 0, 1, 2 and so on while no item is deleted.
+                ' OnRecvEvent maps a clicked id back to its key through this value.
+                menuItem = Me.GetFreeMenuItemEventId()
 
                 SyncLock simConnectInstance
                     simConnectInstance.MenuAddItem(pText, menuItem, 0)
@@ -528,7 +536,7 @@ Public Class FsxConnector
             If Me.PrimaryNetworkBridgeClient IsNot Nothing Then
                 Me.PrimaryNetworkBridgeClient.Esp_AddSubMenuItem(pMainMenuKey, pKey, pText)
             Else
-                menuItem = CType(Me.MenuItemsByEventId.Count, MenuItem)
+                menuItem = Me.GetFreeMenuItemEventId()
                 ' The parent must already be registered under pMainMenuKey, or the lookup
                 ' fails before anything is sent to the simulator.
                 mainMenuItem = CType(Me.MenuItemsByKey.Item(pMainMenuKey), MenuItem)
@@ -697,7 +705,7 @@ Public Class FsxConnector
 
     Public Sub ExportWeatherRadarImage()
         'Create a black and light blue picture with dimension 64 pixels by 64 pixels.
-        Dim bmp As New System.Drawing.Bitmap(64, 64)
+        Using bmp As New System.Drawing.Bitmap(64, 64)
         Dim row As Integer
         Dim col As Integer
 
@@ -719,13 +727,14 @@ Public Class FsxConnector
                         Case 255
                             bmp.SetPixel(col, row, System.Drawing.Color.Black)
                         Case Else
-                            Diagnostics.Debugger.Break()
+                            bmp.SetPixel(col, row, BlendRadarColor(CInt(cloudStateData(row * 64 + col))))
                     End Select
                 Next
             Next
 
             bmp.Save("C:\Temp\wxradar.bmp")
         End SyncLock
+        End Using
     End Sub
 
     Private Sub OnRecvCloudState(ByVal sender As SimConnect, ByVal data As SIMCONNECT_RECV_CLOUD_STATE)
@@ -737,6 +746,19 @@ Public Class FsxConnector
                 Me.RequestDataReady = True
         End Select
     End Sub
+
+    Private Function GetFreeMenuItemEventId() As MenuItem
+        Dim eventId As Integer = Me.MenuItemsByEventId.Count
+        While Me.MenuItemsByEventId.ContainsKey(CType(eventId, MenuItem))
+            eventId += 1
+        End While
+        Return CType(eventId, MenuItem)
+    End Function
+
+    Private Shared Function BlendRadarColor(ByVal pDensity As Integer) As System.Drawing.Color
+        Dim clear As System.Drawing.Color = System.Drawing.Color.LightBlue
+        Return System.Drawing.Color.FromArgb(clear.R * (255 - pDensity) \ 255, clear.G * (255 - pDensity) \ 255, clear.B * (255 - pDensity) \ 255)
+    End Function
 
 End Class
 #End If
