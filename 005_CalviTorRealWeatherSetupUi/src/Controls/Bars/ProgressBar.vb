@@ -50,6 +50,7 @@ Namespace Controls.Bars
       ' The fill width scales with the full client width, so 50 percent of 359 is 179.5.
       progressDistance = CSng(Me.ClientRectangle.Width / 100.0 * percent)
       pGraphics.FillRectangle(barBrush, 0, 0, progressDistance, Me.ClientRectangle.Height)
+      barBrush.Dispose()
       ' Drawn after the fill and one pixel short, so the right and bottom edges stay visible.
       pGraphics.DrawRectangle(Pens.Silver, 0, 0, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
     End Sub
