@@ -14,7 +14,6 @@ Public Class SimulatorPanel
         FsuipcDescriptionLbl.Text = Environment.CommonConfiguration.Localize("|SimulatorPanel_FsuipcDescription|", Nothing)
         BackHlk.Text = Environment.CommonConfiguration.Localize("<< |Phrase_Back|", Nothing)
         InstallHlk.Text = Environment.CommonConfiguration.Localize("|Phrase_StartInstallation|!", Nothing)
-        InstallHlk_LinkClicked(Nothing, Nothing)
 
     End Sub
 
