@@ -111,9 +111,10 @@ Public Class SplashForm
         Me.Cursor = Cursors.WaitCursor
         Try
             ClientConfiguration.OnlineUpdateUrls = WebApiSupporter.GetProductProperty("OnlineUpdateUrls", "").Split(New Char() {";"c})
-            MainForm.InitializeLocalization()
         Catch ex As Exception
+            CommonConfiguration.LogWarning("OnlineUpdateUrls could not be retrieved.", ex)
         End Try
+        MainForm.InitializeLocalization()
 
         mainWindow = New MainForm()
         ' The startup update check runs only when no arguments were taken.
