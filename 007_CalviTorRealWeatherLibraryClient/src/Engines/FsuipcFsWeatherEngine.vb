@@ -201,6 +201,7 @@ Namespace Engines
                   ' before Unlock; the Get calls are only valid after Process. 24592 and 24600 are
                   ' the same offsets as &H6010 and &H6018 in GetAircraftPosition.
                   .Lock()
+                  Try
                   _barometerOffset = .ReadInteger(32)
                   _altitudeOffset = .ReadDouble(24608) 'Current Altitude
                   _longitudeOffset = .ReadDouble(24592) 'Current Longitude
@@ -211,7 +212,9 @@ Namespace Engines
                   _longitude = .GetDouble(_longitudeOffset)
                   _latitude = .GetDouble(_latitudeOffset)
                   _location = New Location(CSng(_longitude), CSng(_latitude))
-                  .Unlock()
+                  Finally
+                    .Unlock()
+                  End Try
 
                   ' 3.2808399 converts metres to feet, e.g. 300 m gives 984.25 ft. _altitude then
                   ' subtracts _barometer / 80 and rounds to whole feet: with _barometer 800 that
@@ -515,6 +518,7 @@ _NaturalWind:
               If Date.Now > writeDelay Then
                 With FsuipcConnector
                   .Lock()
+                  Try
 
                   ' Write them
                   finalWindSpeed = Convert.ToDouble(Convert.ToInt16(Math.Floor(finalWindSpeed)))
@@ -524,7 +528,9 @@ _NaturalWind:
                   .WriteDouble(&H2DE0, finalWindDirection)
                   .WriteDouble(&H2DE8, finalWindSpeed)
                   .Process()
-                  .Unlock()
+                  Finally
+                    .Unlock()
+                  End Try
 
                   ' The last values change only after a write, so every "reached" check above
                   ' (turbulence, direction estimate, gust) compares against what was sent to the
@@ -659,6 +665,7 @@ _NaturalWind:
 
       With Me.FsuipcConnector
         .Lock()
+        Try
         _longitudeOffset = .ReadDouble(&H6010)
         _latitudeOffset = .ReadDouble(&H6018)
         _groundSpeedOffset = .ReadDouble(&H6030)
@@ -679,7 +686,9 @@ _NaturalWind:
         ' even, so 384 gives 2 and 128 gives 0.
         pSimulationRate = CByte(.GetShort(_simulationRateOffset) / 256)
 
-        .Unlock()
+        Finally
+          .Unlock()
+        End Try
       End With
 
       ' Return the located aircraft location.
