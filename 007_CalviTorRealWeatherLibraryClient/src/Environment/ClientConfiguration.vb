@@ -117,7 +117,17 @@ Namespace Environment
             Try
                 ' Any missing key makes a later OpenSubKey call fail on Nothing, and a missing
                 ' value fails at EndsWith. Both are caught and return String.Empty.
-                fsxApplicationPath = CStr(Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE").OpenSubKey("Microsoft").OpenSubKey("Microsoft Games").OpenSubKey("Flight Simulator").OpenSubKey("10.0").GetValue("AppPath"))
+                Using softwareKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE")
+                    Using microsoftKey As Microsoft.Win32.RegistryKey = softwareKey.OpenSubKey("Microsoft")
+                        Using gamesKey As Microsoft.Win32.RegistryKey = microsoftKey.OpenSubKey("Microsoft Games")
+                            Using simulatorKey As Microsoft.Win32.RegistryKey = gamesKey.OpenSubKey("Flight Simulator")
+                                Using versionKey As Microsoft.Win32.RegistryKey = simulatorKey.OpenSubKey("10.0")
+                                    fsxApplicationPath = CStr(versionKey.GetValue("AppPath"))
+                                End Using
+                            End Using
+                        End Using
+                    End Using
+                End Using
 
                 ' A found path always ends with "\", unlike GetExeFileDirectoryPath.
                 If Not fsxApplicationPath.EndsWith("\") Then
