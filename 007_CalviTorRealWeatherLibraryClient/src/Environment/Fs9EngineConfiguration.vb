@@ -202,12 +202,14 @@ Public Class Fs9EngineConfiguration
         NetworkBridgeHost = pXmlElement.GetAttribute("NetworkBridgeHost")
         NetworkBridgePort = Convert.ToInt32(pXmlElement.GetAttribute("NetworkBridgePort"))
         ' The Length is used as a Boolean, so any non-zero length counts as text present. When the
-        ' attribute is empty the property is left as it was, not cleared, so bridges from an
-        ' earlier Load or assignment survive.
+        ' attribute is empty the property is reset to Nothing, so no secondary bridges remain from
+        ' an earlier Load or assignment.
         If pXmlElement.GetAttribute("SecondaryNetworkBridges").Length Then
             ' "#" separates hosts, so no host may contain it. Empty pieces are kept: "a##b" gives
             ' three entries, the middle one empty.
             SecondaryNetworkBridges = pXmlElement.GetAttribute("SecondaryNetworkBridges").Split("#")
+        Else
+            SecondaryNetworkBridges = Nothing
         End If
 
     End Sub
