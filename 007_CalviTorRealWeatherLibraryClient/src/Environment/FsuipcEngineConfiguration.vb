@@ -172,9 +172,8 @@ Public Class FsuipcEngineConfiguration
         CommunicationDelay = Convert.ToInt16(pXmlElement.GetAttribute("CommunicationDelay"))
         VisibilityControlLoopDelay = Convert.ToInt16(pXmlElement.GetAttribute("VisibilityControlLoopDelay"))
         VisibilityChangeDelay = Convert.ToInt16(pXmlElement.GetAttribute("VisibilityChangeDelay"))
-        ' Read through Convert.ToInt16, so only values from -32768 to 32767 load, although the
-        ' property holds an Integer.
-        VisibilityChangeFactor = Convert.ToInt16(pXmlElement.GetAttribute("VisibilityChangeFactor"))
+        ' Read through Convert.ToInt32, so any value the Integer property holds loads.
+        VisibilityChangeFactor = Convert.ToInt32(pXmlElement.GetAttribute("VisibilityChangeFactor"))
         WindControlLoopDelay = Convert.ToInt16(pXmlElement.GetAttribute("WindControlLoopDelay"))
         NormalWindChangeDelay = Convert.ToInt16(pXmlElement.GetAttribute("NormalWindChangeDelay"))
         MinimumWindChangeDelay = Convert.ToInt16(pXmlElement.GetAttribute("MinimumWindChangeDelay"))
