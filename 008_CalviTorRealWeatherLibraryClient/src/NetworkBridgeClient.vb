@@ -103,6 +103,11 @@ Public Class NetworkBridgeClient
                 Throw New NetworkBridgeClientException(New Exception(_result.Split(CChar("§"))(1)))
             End If
 
+        Catch _exception As IOException
+            ' A read that timed out leaves its reply on the way, so the connection is closed
+            ' rather than letting that reply answer the next telegram.
+            Me.TcpClient.Close()
+            Throw
         Finally
             ' Leave write lock
             ExitWrite()
@@ -143,17 +148,22 @@ Public Class NetworkBridgeClient
             With New TcpClient() With {
                     .ReceiveTimeout = 2000
                 }
-                .Connect(Host, Port)
-                _stream = .GetStream()
-                With New StreamReader(_stream)
-                    With New StreamWriter(_stream) With {.AutoFlush = True}
-                        .WriteLine("get_port")
+                Try
+                    .Connect(Host, Port)
+                    _stream = .GetStream()
+                    With New StreamReader(_stream)
+                        With New StreamWriter(_stream) With {.AutoFlush = True}
+                            .WriteLine("get_port")
+                        End With
+                        _port = CInt(.ReadLine())
                     End With
-                    _port = CInt(.ReadLine())
-                End With
+                Finally
+                    .Close()
+                End Try
             End With
 
             ' Establish TCP connection
+            If Me.TcpClient IsNot Nothing Then Me.TcpClient.Close()
             Me.TcpClient = New TcpClient
 
             ' We need to multiply with 1000 because ReceiveTimeout is in milliseconds.
@@ -196,6 +206,9 @@ Public Class NetworkBridgeClient
     Public Sub Disconnect()
         Try
             SendTelegram("Disconnect")
+        Catch _exception As Exception
+        End Try
+        Try
             Me.TcpClient.Close()
         Catch _exception As Exception
         End Try
