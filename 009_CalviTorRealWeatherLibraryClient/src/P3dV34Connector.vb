@@ -103,16 +103,28 @@ Public Class P3dV34Connector
                 ' before the secondary bridges connect.
                 QueryEventsThread = New Thread(AddressOf Me.QueryEvents)
                 QueryEventsThread.Start()
-                For Each vSecondaryNetworkBridgeClient In SecondaryNetworkBridgeClients
-                    vSecondaryNetworkBridgeClient.Connect()
-                    vSecondaryNetworkBridgeClient.Esp_Connect(ESC_AUTO_DETECT_SIM, pTimeOut)
-                Next
+                Try
+                    For Each vSecondaryNetworkBridgeClient In SecondaryNetworkBridgeClients
+                        vSecondaryNetworkBridgeClient.Connect()
+                        vSecondaryNetworkBridgeClient.Esp_Connect(ESC_AUTO_DETECT_SIM, pTimeOut)
+                    Next
+                Catch
+                    QueryEventsThread.Abort()
+                    PrimaryNetworkBridgeClient.Esp_Disconnect()
+                    Throw
+                End Try
             End If
             ' This is reached only after every bridge has connected. A failure on any of them
             ' leaves IsConnected unchanged.
             IsConnected = True
         Catch pException As System.Exception
             HandleException(pException, False)
+            If PrimaryNetworkBridgeClient Is Nothing Then
+                If FsConnection IsNot Nothing Then FsConnection.Dispose()
+                FsConnection = Nothing
+                If FsMessagesForm IsNot Nothing Then FsMessagesForm.Close()
+                FsMessagesForm = Nothing
+            End If
             Throw New ConnectionException(pException)
         End Try
     End Sub
@@ -199,10 +211,10 @@ Public Class P3dV34Connector
             If PrimaryNetworkBridgeClient IsNot Nothing Then
                 Return PrimaryNetworkBridgeClient.Esp_GetAircraftGroundSpeed
             End If
-            RequestDataReady = False
             ' The lock keeps this request and its wait together, so no other locked caller can
             ' reuse the shared flag before the result is read.
             SyncLock FsConnection
+                RequestDataReady = False
                 FsConnection.RequestDataOnSimObjectType(EspConnector.DataRequest.AircraftPosition, EspConnector.DataDefinition.AircraftPosition, 0, SIMCONNECT_SIMOBJECT_TYPE.USER)
                 WaitForData()
             End SyncLock
@@ -217,8 +229,8 @@ Public Class P3dV34Connector
             If PrimaryNetworkBridgeClient IsNot Nothing Then
                 Return PrimaryNetworkBridgeClient.Esp_IsAircraftOnGround
             End If
-            RequestDataReady = False
             SyncLock FsConnection
+                RequestDataReady = False
                 FsConnection.RequestDataOnSimObjectType(EspConnector.DataRequest.AircraftPosition, EspConnector.DataDefinition.AircraftPosition, 0, SIMCONNECT_SIMOBJECT_TYPE.USER)
                 WaitForData()
             End SyncLock
@@ -427,10 +439,10 @@ Public Class P3dV34Connector
                 ' calls, which go to every bridge.
                 PrimaryNetworkBridgeClient.Esp_AddMenuItem(pKey, pText)
             Else
-                ' The new event id is the current number of registered items, so ids start at 0
-                ' after Connect clears both maps. Dictionary.Add throws on a duplicate key or id,
-                ' which reaches the caller as CommunicationException.
-                vMenuItem = MenuItemsByEventId.Count
+                ' The new event id is the first unused id from the current number of registered
+                ' items upward, so ids start at 0 after Connect clears both maps. Dictionary.Add
+                ' throws on a duplicate key or id, which reaches the caller as CommunicationException.
+                vMenuItem = NextMenuEventId()
                 FsConnection.MenuAddItem(pText, vMenuItem, 0)
                 MenuItemsByEventId.Add(vMenuItem, pKey)
                 MenuItemsByKey.Add(pKey, vMenuItem)
@@ -448,7 +460,7 @@ Public Class P3dV34Connector
             If PrimaryNetworkBridgeClient IsNot Nothing Then
                 PrimaryNetworkBridgeClient.Esp_AddSubMenuItem(pMainMenuKey, pKey, pText)
             Else
-                vMenuItem = MenuItemsByEventId.Count
+                vMenuItem = NextMenuEventId()
                 ' The parent key must already be registered. Otherwise the lookup throws and the
                 ' sub-item is not added.
                 vSubMenuItem = MenuItemsByKey(pMainMenuKey)
@@ -461,6 +473,14 @@ Public Class P3dV34Connector
             Throw New CommunicationException(pException)
         End Try
     End Sub
+
+    Private Function NextMenuEventId() As EspConnector.MenuItem
+        Dim vEventId As Integer = MenuItemsByEventId.Count
+        Do While MenuItemsByEventId.ContainsKey(CType(vEventId, EspConnector.MenuItem))
+            vEventId += 1
+        Loop
+        Return CType(vEventId, EspConnector.MenuItem)
+    End Function
 
     Public Overrides Sub DeleteMenuItem(pKey As String)
         Dim vMenuItem As New EspConnector.MenuItem
@@ -582,25 +602,29 @@ Public Class P3dV34Connector
     Public Sub ExportWeatherRadarImage()
         Dim vBitMap As New Bitmap(64, 64)
         Dim pRadarDenity As Integer
-        SyncLock FsConnection
-            RequestDataReady = False
-            ' The area runs from minimum latitude, longitude and altitude to maximum latitude,
-            ' longitude and altitude, in the order SimConnect expects.
-            FsConnection.WeatherRequestCloudState(DataRequest.WeatherRadar, CSng(40.5), CSng(-74), CSng(0), CSng(40.8), CSng(-73.5), CSng(800), 0)
-            WaitForData()
-            For vY As Integer = 0 To 63
-                For vX As Integer = 0 To 63
-                    ' Samples are read row by row from a 64 by 64 grid, for example x=3, y=2 gives
-                    ' index 2*64+3 = 131. Each sample is used as red, green and blue alike, so it
-                    ' must lie between 0 and 255.
-                    pRadarDenity = pCloudDataRawSamples(vY * 64 + vX)
-                    vBitMap.SetPixel(vX, vY, System.Drawing.Color.FromArgb(pRadarDenity, pRadarDenity, pRadarDenity))
+        Try
+            SyncLock FsConnection
+                RequestDataReady = False
+                ' The area runs from minimum latitude, longitude and altitude to maximum latitude,
+                ' longitude and altitude, in the order SimConnect expects.
+                FsConnection.WeatherRequestCloudState(DataRequest.WeatherRadar, CSng(40.5), CSng(-74), CSng(0), CSng(40.8), CSng(-73.5), CSng(800), 0)
+                WaitForData()
+                For vY As Integer = 0 To 63
+                    For vX As Integer = 0 To 63
+                        ' Samples are read row by row from a 64 by 64 grid, for example x=3, y=2 gives
+                        ' index 2*64+3 = 131. Each sample is used as red, green and blue alike, so it
+                        ' must lie between 0 and 255.
+                        pRadarDenity = pCloudDataRawSamples(vY * 64 + vX)
+                        vBitMap.SetPixel(vX, vY, System.Drawing.Color.FromArgb(pRadarDenity, pRadarDenity, pRadarDenity))
+                    Next
                 Next
-            Next
-            ' The relative path writes into the current working directory and replaces any earlier
-            ' image there.
-            vBitMap.Save("Weather.Radar.bmp")
-        End SyncLock
+                ' The relative path writes into the current working directory and replaces any earlier
+                ' image there.
+                vBitMap.Save("Weather.Radar.bmp")
+            End SyncLock
+        Finally
+            vBitMap.Dispose()
+        End Try
     End Sub
 
     Private Sub P3d_OnRecvCloudState(ByVal pSender As SimConnect, ByVal pData As MibeLix.Prepar3D.SimConnect.SIMCONNECT_RECV_CLOUD_STATE)
