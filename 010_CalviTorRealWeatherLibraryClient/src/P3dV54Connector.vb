@@ -100,6 +100,11 @@ Public Class P3dV54Connector
 
         Catch ex As System.Exception
             HandleException(ex, False)
+            If PrimaryNetworkBridgeClient Is Nothing Then
+                If Fsx IsNot Nothing Then Fsx.Dispose()
+                Fsx = Nothing
+                If WndProcWindow IsNot Nothing Then WndProcWindow.Close()
+            End If
             Throw New FsConnector.ConnectionException(ex)
         End Try
     End Sub
@@ -500,9 +505,12 @@ Public Class P3dV54Connector
                 PrimaryNetworkBridgeClient.Esp_AddMenuItem(pKey, pText)
             Else
 
-                ' The new ID is the current count, so after Connect clears the maps the IDs
-                ' start at 0. With two items already added, the next ID is 2.
+                ' The new ID starts at the current count and moves past any ID still in use,
+                ' so after Connect clears the maps the IDs start at 0.
                 ItemNum = MenuItemsByEventId.Count
+                Do While MenuItemsByEventId.ContainsKey(ItemNum)
+                    ItemNum = CType(ItemNum + 1, MenuItem)
+                Loop
                 Fsx.MenuAddItem(pText, ItemNum, 0)
 
                 MenuItemsByEventId.Add(ItemNum, pKey)
@@ -524,6 +532,9 @@ Public Class P3dV54Connector
             Else
 
                 SubItemNum = MenuItemsByEventId.Count
+                Do While MenuItemsByEventId.ContainsKey(SubItemNum)
+                    SubItemNum = CType(SubItemNum + 1, MenuItem)
+                Loop
                 ' The parent must already be registered, because its key is looked up to find
                 ' its ID.
                 ItemNum = MenuItemsByKey.Item(pMainMenuKey)
