@@ -262,7 +262,7 @@ Public Class FlightPlan
             lWaypoint.Sequence = 0
 
             If lDummyInteger <= 3 Then
-                lWaypoint.Altitude = lSituation.Station.Elevation
+                lWaypoint.Altitude = lSituation.Station.ElevationFeet
             End If
 
             ' Sequence must match the filled-in altitude, because ApplyProfile restores Altitude
@@ -280,7 +280,7 @@ Public Class FlightPlan
             lWaypoint.Sequence = 0
 
             If lDummyInteger <= 3 Then
-                lWaypoint.Altitude = lSituation.Station.Elevation
+                lWaypoint.Altitude = lSituation.Station.ElevationFeet
             End If
 
             lWaypoint.Sequence = lWaypoint.Altitude
@@ -1208,13 +1208,13 @@ Public Class FlightPlan
         If Not lOriginationWaypoint Is Nothing Then
             ' Prepended only when the route does not already start at that station, so the
             ' endpoint is never listed twice.
-            If lFlightPlan.Waypoints.First.Name <> lOriginationWaypoint.Name Then
+            If lFlightPlan.Waypoints.Count = 0 OrElse lFlightPlan.Waypoints.First.Name <> lOriginationWaypoint.Name Then
                 lFlightPlan.Waypoints.Insert(0, lOriginationWaypoint)
             End If
         End If
 
         If Not lDestinationWaypoint Is Nothing Then
-            If lFlightPlan.Waypoints.Last.Name <> lDestinationWaypoint.Name Then
+            If lFlightPlan.Waypoints.Count = 0 OrElse lFlightPlan.Waypoints.Last.Name <> lDestinationWaypoint.Name Then
                 lFlightPlan.Waypoints.Add(lDestinationWaypoint)
             End If
         End If
