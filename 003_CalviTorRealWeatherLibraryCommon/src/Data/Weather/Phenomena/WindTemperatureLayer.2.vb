@@ -82,12 +82,14 @@ Public Class WindTemperatureLayer
   End Sub
 
   Friend Shared Function FromXml(ByVal pElement As System.Xml.XmlElement) As WindTemperatureLayer
-    ' wspd must lie in 0 to 255, or the conversion to Byte throws an OverflowException.
-    Return New WindTemperatureLayer(System.Convert.ToInt32(pElement.GetAttribute("alt")), _
+    ' wspd is read as a Short, so any stored WindSpeed, including the unset value, is restored.
+    Dim layer As New WindTemperatureLayer(System.Convert.ToInt32(pElement.GetAttribute("alt")), _
                                     System.Convert.ToInt16(pElement.GetAttribute("temp")), _
                                     System.Convert.ToInt16(pElement.GetAttribute("wdir")), _
-                                    CType(System.Convert.ToInt16(pElement.GetAttribute("wspd")), Byte), _
+                                    CByte(0), _
                                     CType(System.Convert.ToByte(pElement.GetAttribute("turbStr")), PhenomenonStrength))
+    layer.WindSpeed = System.Convert.ToInt16(pElement.GetAttribute("wspd"))
+    Return layer
   End Function
 
   Friend Function ToXml(ByVal pDocument As System.Xml.XmlDocument) As System.Xml.XmlElement
