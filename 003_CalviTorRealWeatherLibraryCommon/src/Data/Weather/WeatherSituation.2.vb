@@ -646,6 +646,7 @@ Namespace Data.Weather
             ' sky of only cirrus.
             If vHasClouds = False Then
                 vString.Append("SKC")
+                vString.Append(Space(1))
             End If
             If Me.Temperature < 0 Then vString.Append("M")
             ' Temperature and dew point must be set, because Math.Abs throws OverflowException on
@@ -828,6 +829,9 @@ Namespace Data.Weather
                 .WindHasVariableDirection = Me.WindHasVariableDirection
                 .WindVariableDirectionFrom = Me.WindVariableDirectionFrom
                 .WindVariableDirectionTo = Me.WindVariableDirectionTo
+                .WindHasGusts = Me.WindHasGusts
+                .WindGustSpeed = Me.WindGustSpeed
+                .WindTurbulenceStrength = Me.WindTurbulenceStrength
                 .Visibility = Me.Visibility
                 .PrecipitationType = Me.PrecipitationType
                 .PrecipitationStrength = Me.PrecipitationStrength
@@ -835,6 +839,7 @@ Namespace Data.Weather
                 .Temperature = Me.Temperature
                 .DewPoint = Me.DewPoint
                 .Pressure = Me.Pressure
+                .TurbulenceEffect = Me.TurbulenceEffect
                 For Each qLayer As CloudLayer In Me.CloudLayers
                     .CloudLayers.Add(qLayer.GetClone())
                 Next
