@@ -16,6 +16,7 @@ Namespace Environment
 #Region "Variables"
 
         Private Shared _dictionary As Dictionary(Of String, String) = Nothing
+        Private Shared ReadOnly _dictionaryLock As New Object
         Private Shared _logLock As New Threading.ReaderWriterLockSlim
         Private Shared ReadOnly _threads As Dictionary(Of Integer, String) = New Dictionary(Of Integer, String)
         Private Shared ReadOnly _threadsLock As Threading.ReaderWriterLockSlim = New Threading.ReaderWriterLockSlim()
@@ -77,12 +78,14 @@ Namespace Environment
                 ' Loaded on first use from DataPath, so WorkingPath must be set before the first
                 ' Localize call. The field is assigned before loading, so if the load throws,
                 ' later calls see the empty or partial dictionary and do not retry.
-                If _dictionary Is Nothing Then
-                    _dictionary = New Dictionary(Of String, String)
-                    LoadLocalizationDictionary(DataPath & "\Localization.xml")
-                End If
+                SyncLock _dictionaryLock
+                    If _dictionary Is Nothing Then
+                        _dictionary = New Dictionary(Of String, String)
+                        LoadLocalizationDictionary(DataPath & "\Localization.xml")
+                    End If
 
-                Return _dictionary
+                    Return _dictionary
+                End SyncLock
             End Get
         End Property
 
