@@ -8,9 +8,9 @@ Namespace Supporters
         ''' <param name="pFilePath">A path pointing to a file.</param>
         ''' <returns>The path.</returns>
         Public Shared Function GetPath(ByVal pFilePath As String)
-            ' A path without a backslash makes LastIndexOf return -1 and Substring throw.
-            ' "C:\Data\a.txt" gives "C:\Data", with no trailing separator.
-            Return pFilePath.Substring(0, pFilePath.LastIndexOf(ChrW(92)))
+            ' "C:\Data\a.txt" gives "C:\Data", with no trailing separator, and a path without a
+            ' backslash gives "".
+            Return pFilePath.Substring(0, Math.Max(0, pFilePath.LastIndexOf(ChrW(92))))
         End Function
 
         ''' <summary>
