@@ -23,7 +23,6 @@ Public Class GeographicalSupporter
     Dim lLatDelta As Single = Abs(pLocation1.Latitude + 90 - (pLocation2.Latitude + 90))
     Dim lLongDelta As Single = Abs(pLocation1.Longitude + 180 - (pLocation2.Longitude + 180))
 
-    If lLatDelta > 90 Then lLatDelta = 180 - lLatDelta
     If lLongDelta > 180 Then lLongDelta = 360 - lLongDelta
 
     If lLatDelta > lLongDelta Then Return lLatDelta Else Return lLongDelta
