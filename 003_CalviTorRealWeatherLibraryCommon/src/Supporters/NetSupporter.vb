@@ -43,9 +43,9 @@ Public Class NetSupporter
     ftp.KeepAlive = False
     ftp.ReadWriteTimeout = 2147483647
     ftp.Timeout = 2147483647
-    Dim requestStream As Stream = ftp.GetRequestStream
-    requestStream.Write(fileStream, 0, fileStream.Length)
-    requestStream.Close()
+    Using requestStream As Stream = ftp.GetRequestStream
+      requestStream.Write(fileStream, 0, fileStream.Length)
+    End Using
     Dim ftpResponse As FtpWebResponse = ftp.GetResponse
     ftpResponse.Close()
   End Sub
@@ -54,14 +54,16 @@ Public Class NetSupporter
 #Region "Downloading"
   Public Shared Function HttpDownload(pUrls As IEnumerable(Of String), pTimeOut As Integer, pRetries As Byte, Optional pStatusDelegate As UpdateDownloadStatus = Nothing) As Byte()
     Dim result As Byte() = Nothing
+    Dim errors As New List(Of Exception)
     For Each url In pUrls
       Try
         result = Download(url, pTimeOut, pStatusDelegate)
         Return result
       Catch ex As Exception
+        errors.Add(ex)
       End Try
     Next
-    Throw New DownloadFailedException(pUrls(0).ToString, Nothing)
+    Throw New DownloadFailedException(String.Join(", ", pUrls), New AggregateException(errors))
   End Function
 
   Public Shared Function HttpDownload(pUrl As String, pTimeOut As Integer, pRetries As Byte, Optional pStatusDelegate As UpdateDownloadStatus = Nothing) As Byte()
