@@ -71,12 +71,14 @@ Public Class EspEngineConfiguration
         NetworkBridgeHost = pXmlElement.GetAttribute("NbHost")
         NetworkBridgePort = Convert.ToInt32(pXmlElement.GetAttribute("NbPort"))
 
-        ' An empty or absent SecNb leaves SecondaryNetworkBridges unchanged, which is Nothing
-        ' unless an earlier Load set it. A nonzero length converts to True.
+        ' An empty or absent SecNb resets SecondaryNetworkBridges to Nothing, so no secondary
+        ' bridges remain from an earlier Load. A nonzero length converts to True.
         If pXmlElement.GetAttribute("SecNb").Length Then
             ' Every "#" splits, so "a#b" yields two entries and "a##b" yields three with an empty
             ' middle one. A host containing "#" cannot round-trip.
             SecondaryNetworkBridges = pXmlElement.GetAttribute("SecNb").Split("#")
+        Else
+            SecondaryNetworkBridges = Nothing
         End If
     End Sub
 
@@ -116,8 +118,7 @@ Public Class EspEngineConfiguration
 
         Dim NetworkBridgeSerial As String = ""
 
-        ' Nothing is written as an empty attribute. Load then leaves the array untouched rather
-        ' than setting it back to Nothing.
+        ' Nothing is written as an empty attribute, which Load sets back to Nothing.
         If Not SecondaryNetworkBridges Is Nothing Then
             For Each Nb As String In SecondaryNetworkBridges
                 ' The separator depends on the text built so far, not on position, so leading
