@@ -45,10 +45,16 @@ Public Class P3dV54Connector
                 QueryEventsThread.Start()
 
                 'Connect secondary network bridges.
-                For Each NetworkBridgeClient As NetworkBridgeClient In SecondaryNetworkBridgeClients
-                    NetworkBridgeClient.Connect()
-                    NetworkBridgeClient.Esp_Connect("WndProc", pTimeOut)
-                Next
+                Try
+                    For Each NetworkBridgeClient As NetworkBridgeClient In SecondaryNetworkBridgeClients
+                        NetworkBridgeClient.Connect()
+                        NetworkBridgeClient.Esp_Connect("WndProc", pTimeOut)
+                    Next
+                Catch
+                    QueryEventsThread.Abort()
+                    PrimaryNetworkBridgeClient.Esp_Disconnect()
+                    Throw
+                End Try
             Else
                 'Connect simulator.
                 WndProcWindow = New SimConnectHostForm
@@ -222,11 +228,11 @@ Public Class P3dV54Connector
             If PrimaryNetworkBridgeClient IsNot Nothing Then
                 Return PrimaryNetworkBridgeClient.Esp_GetAircraftGroundSpeed
             Else
-                'Initialize.
-                RequestDataReady = False
                 ' Holding the lock keeps other locked callers from sending a request between
                 ' this request and its wait.
                 SyncLock Fsx
+                    'Initialize.
+                    RequestDataReady = False
                     Fsx.RequestDataOnSimObjectType(DataRequest.AircraftPosition, DataDefinition.AircraftPosition, 0, SIMCONNECT_SIMOBJECT_TYPE.USER)
                     WaitForData(Integer.MinValue)
                 End SyncLock
@@ -242,10 +248,9 @@ Public Class P3dV54Connector
             If PrimaryNetworkBridgeClient IsNot Nothing Then
                 Return PrimaryNetworkBridgeClient.Esp_IsAircraftOnGround
             Else
-                'Initialize.
-                RequestDataReady = False
-
                 SyncLock Fsx
+                    'Initialize.
+                    RequestDataReady = False
                     Fsx.RequestDataOnSimObjectType(DataRequest.AircraftPosition, DataDefinition.AircraftPosition, 0, SIMCONNECT_SIMOBJECT_TYPE.USER)
                     WaitForData(Integer.MinValue)
                 End SyncLock
@@ -410,6 +415,7 @@ Public Class P3dV54Connector
 
             Else
                 'Establish connection with simulator.
+                SyncLock Fsx
                 Do
                     ' Fields are reset on every attempt so a retry cannot return the previous
                     ' attempt's report.
@@ -441,6 +447,7 @@ Public Class P3dV54Connector
                         Exit Do
                     End If
                 Loop
+                End SyncLock
 
                 ResultsList.Add(ResultString)
                 Return ResultsList.ToArray
