@@ -42,10 +42,16 @@ Public Class P3dV14Connector
                 QueryEventsThread = New Thread(AddressOf QueryEvents)
                 QueryEventsThread.Start()
 
-                For Each CurrentNetworkBridge As NetworkBridgeClient In SecondaryNetworkBridgeClients
-                    CurrentNetworkBridge.Connect()
-                    CurrentNetworkBridge.Esp_Connect("p3dv14", pTimeOut)
-                Next
+                Try
+                    For Each CurrentNetworkBridge As NetworkBridgeClient In SecondaryNetworkBridgeClients
+                        CurrentNetworkBridge.Connect()
+                        CurrentNetworkBridge.Esp_Connect("p3dv14", pTimeOut)
+                    Next
+                Catch
+                    QueryEventsThread.Abort()
+                    PrimaryNetworkBridgeClient.Esp_Disconnect()
+                    Throw
+                End Try
             Else
                 'Direct connection
                 'Create event handler
@@ -106,6 +112,11 @@ Public Class P3dV14Connector
             IsConnected = True
         Catch ex As Exception
             HandleException(ex, False)
+            If PrimaryNetworkBridgeClient Is Nothing Then
+                If Connection IsNot Nothing Then Connection.Dispose()
+                Connection = Nothing
+                If EventHandler IsNot Nothing Then EventHandler.Close()
+            End If
             Throw New FsConnector.ConnectionException(ex)
         End Try
     End Sub
@@ -217,12 +228,11 @@ Public Class P3dV14Connector
             If PrimaryNetworkBridgeClient IsNot Nothing Then
                 Return PrimaryNetworkBridgeClient.Esp_GetAircraftGroundSpeed()
             Else
-                RequestDataReady = False
-
                 ' The lock covers both the request and the wait, so another caller that locks
                 ' the connection cannot clear the shared flag or overwrite the result in
                 ' between.
                 SyncLock Connection
+                    RequestDataReady = False
                     Connection.RequestDataOnSimObjectType(DataRequest.AircraftPosition, DataDefinition.AircraftPositionData, 0, 0)
                     WaitForData(Integer.MinValue)
                 End SyncLock
@@ -240,9 +250,8 @@ Public Class P3dV14Connector
             If PrimaryNetworkBridgeClient IsNot Nothing Then
                 Return PrimaryNetworkBridgeClient.Esp_IsAircraftOnGround()
             Else
-                RequestDataReady = False
-
                 SyncLock Connection
+                    RequestDataReady = False
                     Connection.RequestDataOnSimObjectType(DataRequest.AircraftPosition, DataDefinition.AircraftPositionData, 0, 0)
                     WaitForData(Integer.MinValue)
                 End SyncLock
@@ -389,6 +398,7 @@ Public Class P3dV14Connector
                 Next
                 Return lSavedMetars.ToArray
             Else
+                SyncLock Connection
                 Do
                     lSavedMetars.Clear()
 
@@ -418,6 +428,7 @@ Public Class P3dV14Connector
                     ' observation exception handler, ends the loop.
                     If lCurrentMetar.Length <= 0 OrElse lCurrentMetar.StartsWith(pCode & "&") Then Exit Do
                 Loop
+                End SyncLock
                 lSavedMetars.Add(lCurrentMetar)
 
                 Return lSavedMetars.ToArray
@@ -476,9 +487,12 @@ Public Class P3dV14Connector
                 ' Menu items go only to the primary bridge and not to the secondary ones.
                 PrimaryNetworkBridgeClient.Esp_AddMenuItem(pKey, pText)
             Else
-                ' The new event ID is the current number of items, so with items 0, 1 and 2
-                ' registered the next one gets 3.
+                ' The new event ID starts at the current number of items and moves past any ID
+                ' still in use, so with items 0, 1 and 2 registered the next one gets 3.
                 lNewMenuItem = MenuItemsByEventId.Count
+                Do While MenuItemsByEventId.ContainsKey(lNewMenuItem)
+                    lNewMenuItem = CType(lNewMenuItem + 1, MenuItem)
+                Loop
                 Connection.MenuAddItem(pText, lNewMenuItem, 0)
                 ' A key or ID that is already present makes Add throw after the item is
                 ' already in the simulator menu. The caller then gets a
@@ -501,6 +515,9 @@ Public Class P3dV14Connector
                 PrimaryNetworkBridgeClient.Esp_AddSubMenuItem(pMainMenuKey, pKey, pText)
             Else
                 lNewMenuItem = MenuItemsByEventId.Count
+                Do While MenuItemsByEventId.ContainsKey(lNewMenuItem)
+                    lNewMenuItem = CType(lNewMenuItem + 1, MenuItem)
+                Loop
                 ' An unknown parent key throws KeyNotFoundException, which ends in a
                 ' CommunicationException.
                 lParentMenuItem = MenuItemsByKey(pMainMenuKey)
