@@ -363,6 +363,7 @@ Public Class P3dV34Connector
                 ' always returns exactly one entry.
                 Return vMetars.ToArray()
             End If
+            SyncLock FsConnection
             Do
                 vMetars.Clear()
                 RequestResultWeatherObservation = ""
@@ -390,6 +391,7 @@ Public Class P3dV34Connector
                     Exit Do
                 End If
             Loop
+            End SyncLock
             vMetars.Add(vRequestResultWeatherObservation)
             Return vMetars.ToArray()
         Catch pException As System.Exception
