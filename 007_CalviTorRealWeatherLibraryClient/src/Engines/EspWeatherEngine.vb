@@ -651,6 +651,7 @@ Namespace Engines
                 ' &H250 and &H251 are read, set to 0, then written back with their original
                 ' values, with 1 s between the steps and 4 s after.
                 .Lock()
+                Try
                 lAiRequest1 = .ReadByte(&H250)
                 lAiRequest2 = .ReadByte(&H251)
                 .Process()
@@ -664,7 +665,9 @@ Namespace Engines
                 .WriteByte(&H250, lPtrValue1)
                 .WriteByte(&H251, lPtrValue2)
                 .Process()
-                .Unlock()
+                Finally
+                  .Unlock()
+                End Try
             End With
             System.Threading.Thread.Sleep(4000)
 

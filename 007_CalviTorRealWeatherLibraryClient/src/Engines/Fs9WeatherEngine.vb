@@ -472,6 +472,7 @@ sendWeatherCode_2:
             CommonConfiguration.LogInformation(String.Format("{0} - Forcing Aircraft Reset", EngineName), EngineName)
             With FsuipcConnector
                 .Lock()
+                Try
                 .WriteInteger(12564, 0)
                 .WriteInteger(12560, 1009)
                 .Process()
@@ -484,7 +485,9 @@ sendWeatherCode_2:
                 .Process()
 
                 Threading.Thread.Sleep(4000)
-                .Unlock()
+                Finally
+                  .Unlock()
+                End Try
             End With
 
             CommonConfiguration.LogInformation(String.Format("{0} - Completed Aircraft Reset", EngineName), EngineName)
@@ -588,6 +591,7 @@ sendWeatherCode_2:
                         With FsuipcConnector
                             '.nLock connector until done
                             .Lock()
+                            Try
 
                             '.nCollect current position data
                             balloonLicenseKey = .ReadDouble(24608)
@@ -600,7 +604,9 @@ sendWeatherCode_2:
                             ' The raw integer is divided by 256, e.g. a raw 2560 gives 10.0.
                             visibility = .GetInteger(visibilityBalloonLicenseKey) / 256.0
 
-                            .Unlock()
+                            Finally
+                              .Unlock()
+                            End Try
 
                             ' Height above the nearest station, converted from metres to feet (1 m
                             ' = 3.2808399 ft); this drives the altitude rule below.
@@ -674,6 +680,7 @@ sendWeatherCode_2:
                         With FsuipcConnector
                             '.nLock connector until done
                             .Lock()
+                            Try
 
                             '.nSet new visibility
                             .WriteDouble(11760, newBalloonVisibility)
@@ -682,7 +689,9 @@ sendWeatherCode_2:
                             .Process()
 
                             '.nUnlock engine
-                            .Unlock()
+                            Finally
+                              .Unlock()
+                            End Try
 
                             '.nEliminate enqueued small changes
                             oldBalloonVisibility = newBalloonVisibility

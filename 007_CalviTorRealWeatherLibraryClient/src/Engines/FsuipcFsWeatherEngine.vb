@@ -799,11 +799,14 @@ _NaturalWind:
     Protected Sub SetClearWeather()
       With FsuipcConnector
         .Lock()
+        Try
         ' The &HC800 word also receives 4 in SetDynamicChangeRate and 256 in
         ' ActivateWeatherChanges.
         .WriteUShort(&HC800, 3)
         .Process()
-        .Unlock()
+        Finally
+          .Unlock()
+        End Try
       End With
     End Sub
 
@@ -816,12 +819,15 @@ _NaturalWind:
     Protected Sub SetDynamicChangeRate(ByVal pRate As UShort)
       With FsuipcConnector
         .Lock()
+        Try
         ' The rate is written before the command value in the same batch. CShort throws
         ' OverflowException for rates above 32767.
         .WriteShort(&HC80C, CShort(pRate))
         .WriteUShort(&HC800, 4)
         .Process()
-        .Unlock()
+        Finally
+          .Unlock()
+        End Try
       End With
     End Sub
 
@@ -831,9 +837,12 @@ _NaturalWind:
     Protected Sub ActivateWeatherChanges()
       With FsuipcConnector
         .Lock()
+        Try
         .WriteUShort(&HC800, 256)
         .Process()
-        .Unlock()
+        Finally
+          .Unlock()
+        End Try
       End With
     End Sub
 
@@ -849,12 +858,15 @@ _NaturalWind:
     Protected Sub DisplayText(ByVal pText As String, ByVal pSeconds As Short)
       With FsuipcConnector
         .Lock()
+        Try
         .WriteString(&H3380, pText)
         .Process()
         ' The seconds are sent in a second Process call, only after the text has been transferred.
         .WriteShort(&H32FA, pSeconds)
         .Process()
-        .Unlock()
+        Finally
+          .Unlock()
+        End Try
       End With
     End Sub
 
