@@ -208,6 +208,44 @@ Namespace Bridges
         End Sub
 
         <Fact>
+        Public Sub ALateReplyDoesNotAnswerTheNextTelegram()
+            Dim lListener As New TcpListener(IPAddress.Loopback, 0)
+            lListener.Start()
+            Dim lPort As Integer = CType(lListener.LocalEndpoint, IPEndPoint).Port
+            ' Answers get_port with its own port and every telegram with its parameter, the first 1.5 s late.
+            Dim lServer As New Thread(Sub()
+                                          Dim lDelay As Integer = 1500
+                                          Try
+                                              Do
+                                                  Dim lStream As NetworkStream = lListener.AcceptTcpClient().GetStream()
+                                                  Dim lReader As New StreamReader(lStream)
+                                                  Dim lWriter As New StreamWriter(lStream) With {.AutoFlush = True}
+                                                  Try
+                                                      Dim lLine As String = lReader.ReadLine()
+                                                      If lLine = "get_port" Then lWriter.WriteLine(lPort) : lLine = Nothing
+                                                      Do While lLine IsNot Nothing
+                                                          Thread.Sleep(lDelay) : lDelay = 0
+                                                          lWriter.WriteLine(lLine.Substring(lLine.IndexOf("¶"c) + 1))
+                                                          lLine = lReader.ReadLine()
+                                                      Loop
+                                                  Catch lError As IOException
+                                                  End Try
+                                              Loop
+                                          Catch lError As Exception
+                                          End Try
+                                      End Sub) With {.IsBackground = True}
+            lServer.Start()
+
+            Dim lClient As NetworkBridgeClient = NetworkBridgeClient.GetClient("127.0.0.1", lPort, 1)
+            lClient.Connect()
+            Assert.Throws(Of NetworkBridgeClient.NetworkBridgeClientException)(Function() lClient.Esp_GetWeather("LSZH"))
+            lClient.Connect()
+            Assert.Equal("LSZB", lClient.Esp_GetWeather("LSZB"))
+            lClient.Disconnect()
+            lListener.Stop()
+        End Sub
+
+        <Fact>
         Public Sub RefusedBridgeFailsToConnect()
             Dim lError As Exception = Assert.Throws(Of FsConnector.ConnectionException)(Sub() Call New FsuipcConnector(True, "127.0.0.1", StandInBridge.FreePort().ToString, Nothing, 1).Open("Fs9", 5))
             Assert.IsType(Of SocketException)(lError.InnerException)

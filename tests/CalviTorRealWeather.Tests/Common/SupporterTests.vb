@@ -16,6 +16,7 @@ Namespace Common
             Assert.InRange(GeographicalSupporter.GetDistance(lOrigin, lNorth), 59.5F, 60.5F)
             Assert.InRange(GeographicalSupporter.GetCourse(lOrigin, lEast), 89.5F, 90.5F)
             Assert.Same(lEast, GeographicalSupporter.GetNearestLocation(New Location(0.2F, 0.9F), {lOrigin, lNorth, lEast}))
+            Assert.Equal(160.0F, GeographicalSupporter.GetMaxDegreeDifference(New Location(80, 0), New Location(-80, 0)))
             Assert.InRange(GeographicalSupporter.GetPointAt(lOrigin, 90, 60).Longitude, 0.99F, 1.01F)
             ' Crossing the date line westwards comes back as an eastern longitude.
             Assert.InRange(GeographicalSupporter.GetPointAt(New Location(0, -179.5F), 270, 60).Longitude, 179.49F, 179.51F)

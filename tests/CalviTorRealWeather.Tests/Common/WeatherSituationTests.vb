@@ -1,4 +1,5 @@
 Imports CalviTor.RealWeather.Library.Common.Data.Weather
+Imports CalviTor.RealWeather.Library.Common.Data.Weather.Effects
 Imports CalviTor.RealWeather.Library.Common.Ui.Controls.Panels
 
 Namespace Common
@@ -13,6 +14,14 @@ Namespace Common
             _Situation.WindHasGusts = True
             _Situation.WindGustSpeed = 25
             Assert.Equal("LSZB 150600Z 27010G25KT 9999 BKN030 15/10 Q1013", _Situation.HighAltitudeWeatherTitle(_Date, False, False, False))
+            _Situation.CloudLayers.Clear()
+            Assert.Equal("LSZB 150600Z 27010G25KT 9999 SKC 15/10 Q1013", _Situation.HighAltitudeWeatherTitle(_Date, False, False, False))
+        End Sub
+
+        <Fact>
+        Public Sub TurbulenceWithOneDirectionKeepsIt()
+            Dim lEffect As New TurbulenceEffect With {.DirectionType = "from/to", .DirectionFrom = 90, .DirectionTo = 90}
+            Assert.Equal(90, lEffect.GetDirection(270))
         End Sub
 
         <Fact>

@@ -84,6 +84,11 @@ Namespace Connectors
       Assert.True(Simulator.ClickMenuItem("Refresh Weather"))
       PumpUntil(Function() lClicked IsNot Nothing)
       Assert.Equal("RefreshWeather", lClicked)
+      ' An item added after another was deleted gets an id of its own.
+      mConnector.AddSubMenuItem("CalviTorRealWeather", "Settings", "Settings")
+      mConnector.DeleteSubMenuItem("CalviTorRealWeather", "RefreshWeather")
+      mConnector.AddSubMenuItem("CalviTorRealWeather", "RefreshWeather", "Refresh Weather")
+      mConnector.DeleteSubMenuItem("CalviTorRealWeather", "Settings")
       mConnector.DeleteSubMenuItem("CalviTorRealWeather", "RefreshWeather")
       mConnector.DeleteMenuItem("CalviTorRealWeather")
       Assert.Empty(Simulator.MenuItems)

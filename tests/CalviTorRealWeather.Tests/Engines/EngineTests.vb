@@ -192,6 +192,20 @@ Namespace Engines
                 Assert.Equal(Attributes(lLoaded), Attributes(lElement))
             Next
             Assert.Equal(49000, XPlaneEngineConfiguration.UdpPort)
+
+            ' A factor above 32767 loads back, and empty bridge lists clear those loaded before.
+            FsuipcEngineConfiguration.VisibilityChangeFactor = 40000
+            lElement = lSaved.CreateElement("Fsuipc")
+            FsuipcEngineConfiguration.Save(lElement)
+            FsuipcEngineConfiguration.Load(lElement)
+            Assert.Equal(40000, FsuipcEngineConfiguration.VisibilityChangeFactor)
+            Dim lCleared As XmlDocument = Configuration()
+            lCleared.SelectSingleNode("//Fs9").Attributes("SecondaryNetworkBridges").Value = ""
+            lCleared.SelectSingleNode("//Esp").Attributes("SecNb").Value = ""
+            Fs9EngineConfiguration.Load(lCleared.SelectSingleNode("//Fs9"))
+            EspEngineConfiguration.Load(lCleared.SelectSingleNode("//Esp"))
+            Assert.Null(Fs9EngineConfiguration.SecondaryNetworkBridges)
+            Assert.Null(EspEngineConfiguration.SecondaryNetworkBridges)
         End Sub
 
         ''' <summary>
