@@ -1,6 +1,7 @@
 Imports CalviTor.RealWeather.Library.Common.Data
 Imports CalviTor.RealWeather.Library.Common.Data.Weather
 Imports CalviTor.RealWeather.Library.Common.Data.Weather.Effects
+Imports CalviTor.RealWeather.Library.Common.Data.Weather.Phenomena
 Imports CalviTor.RealWeather.Library.Common.Environment
 
 Namespace Common
@@ -14,6 +15,7 @@ Namespace Common
         Public Sub SavesLoadsAndFindsTheNearestSituation()
             Dim lCollection = NewCollection({"AAAA", 50.0F, 8.0F}, {"BBBB", 51.0F, 8.0F}, {"CCCC", 53.0F, 8.0F})
             Dim lForecast As New WeatherSituation(lCollection.GetStationByCode("BBBB"), 6) With {.Temperature = 21}
+            lForecast.WindTemperatureLayers.Add(New WindTemperatureLayer With {.Altitude = 2000, .Temperature = 11})
             lCollection.Add(lForecast)
             lCollection.Situations(0)(1).TurbulenceEffect = New TurbulenceEffect With {.FromAltitude = 1000, .ToAltitude = 9000, .DirectionType = "degrees"}
             lCollection.Save(Path.Combine(_Folder, "collection.xml"))
@@ -29,6 +31,7 @@ Namespace Common
             Assert.Equal(lCollection.CollectionDate, lCollection2.CollectionDate)
             Assert.Equal(3, lCollection2.Situations.Count)
             Assert.Equal(21, lCollection2.Situations(6).Single().Temperature)
+            Assert.Equal(Short.MinValue, lCollection2.Situations(6).Single().WindTemperatureLayers.Single().WindSpeed)
             Assert.Equal(9000, lCollection2.Situations(0)(1).TurbulenceEffect.ToAltitude)
             Assert.Equal(14, lCollection2.Situations(0)(2).WindTemperatureLayers.Count)
 
