@@ -1,4 +1,4 @@
-' Stand-in for the offset-IPC client library (namespace FSUIPC) that 008's FsuipcConnector imports;
+' Stand-in for the offset-IPC client library (namespace FSUIPC) that FsuipcConnector imports;
 ' no registry serves it. It holds only the members the connector calls and plays the simulator in
 ' process: a 64 KiB offset memory (FsuipcSimulator) in which Process keeps the writes and fills the
 ' reads, a plain aircraft state at the offsets the engines read, and the weather stamp at &HC824,

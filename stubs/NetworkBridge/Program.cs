@@ -1,5 +1,5 @@
 // Stand-in for the network bridge program: the host that runs beside the simulator and serves the client's
-// NetworkBridgeClient (008) over TCP. The real program drives the simulator; this one keeps a simulator state of its
+// NetworkBridgeClient over TCP. The real program drives the simulator; this one keeps a simulator state of its
 // own (an aircraft, weather stations and their observations, a menu, the text shown, a 64 KiB offset memory) and
 // answers the commands the client sends, no others.
 //

@@ -1,5 +1,5 @@
 ' STAND-IN for the Windows shell's scripting object (COM ProgId "WScript.Shell"), which is not here. It is compiled
-' into the setup (005): CreateObject("WScript.Shell") finds this class by its ProgId. Only the shortcut members the
+' into the setup: CreateObject("WScript.Shell") finds this class by its ProgId. Only the shortcut members the
 ' setup calls. Save writes the link's fields as a desktop entry text file at the link's path, because the binary
 ' shell-link format needs the Windows shell.
 Imports System.Runtime.InteropServices

@@ -1,5 +1,5 @@
 // Stand-in for the simulator's native SimConnect client library: the SimConnect_* entry points
-// behind Module1 (part 011) and the native header types their signatures name. The entry points
+// behind Module1 and the native header types their signatures name. The entry points
 // the connectors call work against the in-process simulator in Simulator.cs; every other entry
 // point returns E_NOTIMPL.
 using System;

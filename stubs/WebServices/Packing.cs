@@ -1,6 +1,6 @@
 // Stand-in for the maker's web services: the packing of their payloads, the wire format the clients use
-// (003 TextSupporter/EncryptionSupporter, 007 PackingSupporter): values joined with Chr(244), as UTF-16 text,
-// gzip-compressed, each byte shifted up by one.
+// (TextSupporter/EncryptionSupporter of the common library, PackingSupporter of the client library): values joined
+// with Chr(244), as UTF-16 text, gzip-compressed, each byte shifted up by one.
 using System;
 using System.IO;
 using System.IO.Compression;
@@ -12,7 +12,7 @@ namespace WebServices
     {
         private const char Separator = (char)244;
 
-        // The middle letter of a packed Boolean that the client reads as True (007 PackingSupporter.ei).
+        // The middle letter of a packed Boolean that the client reads as True (PackingSupporter.ei).
         private const string TrueMarker = "1";
 
         public static byte[] Encrypt(byte[] bytes)
@@ -54,7 +54,7 @@ namespace WebServices
             return Pack(text.ToString());
         }
 
-        // The client's own Boolean packing (007 ed, 003 PackToBytes_Boolean) hides "T" or "F".
+        // The client's own Boolean packing (PackingSupporter.ed and PackToBytes_Boolean) hides "T" or "F".
         public static bool UnpackBoolean(byte[] bytes)
         {
             string text = Unpack(bytes);

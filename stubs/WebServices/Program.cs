@@ -1,7 +1,7 @@
 // Stand-in for the maker's web services, which can't be had here. One console program on loopback serves:
-//  - the shop, product and licence SOAP service (007 WebApi, contract WebApiServiceSoap, namespace
+//  - the shop, product and licence SOAP service (WebApi, contract WebApiServiceSoap, namespace
 //    http://weatherdata.example/), see Shop.cs;
-//  - the weather-data SOAP service (003 JalroniaWebApi, contract IWebApi, namespace http://tempuri.org/), see
+//  - the weather-data SOAP service (JalroniaWebApi, contract IWebApi, namespace http://tempuri.org/), see
 //    Weather.cs;
 //  - plain HTTP GET for the files under data/www (update listing and update files), see Serve below.
 // Both SOAP services take SOAP 1.1 envelopes (BasicHttpBinding) on any path and are told apart by the body element.

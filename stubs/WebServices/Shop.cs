@@ -1,4 +1,4 @@
-// Stand-in for the maker's shop, product and licence service (007 WebApi, contract WebApiServiceSoap). It answers
+// Stand-in for the maker's shop, product and licence service (WebApi, contract WebApiServiceSoap). It answers
 // from the data files (products, derivates, countries, users, coupons, payment methods) and keeps the orders it is
 // sent. An order is unpaid, so CompleteOrder refuses it, until the test's own "pay" call marks it paid. Serial-key
 // activation and the evaluation (licence) calls always refuse.

@@ -1,4 +1,4 @@
-// Stand-in for the maker's weather-data service (003 JalroniaWebApi, contract IWebApi). GetListing answers the
+// Stand-in for the maker's weather-data service (JalroniaWebApi, contract IWebApi). GetListing answers the
 // weather collection files named in data/listing.txt. A download is always refused as not authorised: no serial key
 // passes InitiateDownload, so no request ever exists for GetDownloadSize or GetDownloadPortion.
 using System.IO;

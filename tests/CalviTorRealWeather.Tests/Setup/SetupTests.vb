@@ -10,7 +10,7 @@ Imports CalviTor.RealWeather.Tests.Client
 Namespace Setup
 
     ''' <summary>
-    ''' The setup wizard (005) driven as a user does: its MainForm is shown with the given command line and its links are
+    ''' The setup wizard driven as a user does: its MainForm is shown with the given command line and its links are
     ''' clicked. Each test installs into its own temp folder the files of the Files folder beside the setup.
     ''' </summary>
     Public Class SetupTests
@@ -99,7 +99,7 @@ Namespace Setup
         ''' The child branch of FreshInstallInEnglish: installs the client's build output and ends at the finish page.
         ''' </summary>
         Private Sub InstallTheClientInEnglish()
-            Dim lClient As String = Path.GetDirectoryName(StandInProgram.BuiltFile(Path.Combine("006_CalviTorRealWeatherClientWindows", "src", "bin", "Debug", "net48", "CalviTor Real Weather.exe")))
+            Dim lClient As String = Path.GetDirectoryName(StandInProgram.BuiltFile(Path.Combine("CalviTor.RealWeather.Client.WindowsUi.Ui", "bin", "Debug", "net48", "CalviTor Real Weather.exe")))
             For Each lFile As String In Directory.GetFiles(lClient, "*", SearchOption.AllDirectories)
                 File.Copy(lFile, Path.Combine(SetupConfiguration.SetupPath, "Files", lFile.Substring(lClient.Length + 1)), True)
             Next

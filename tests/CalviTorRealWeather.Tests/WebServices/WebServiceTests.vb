@@ -11,7 +11,7 @@ Imports ClientPacking = CalviTor.RealWeather.Library.Client.Supporters.PackingSu
 Namespace WebServices
 
     ''' <summary>
-    ''' The client's web service jobs through 007's WebApiSupporter and License and 003's weather download, against the
+    ''' The client's web service jobs through the client library's WebApiSupporter and License and the common library's weather download, against the
     ''' web services stand-in; then their error paths.
     ''' </summary>
     <Collection("CommonConfiguration")>
