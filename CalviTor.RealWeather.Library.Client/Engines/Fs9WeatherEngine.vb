@@ -76,15 +76,15 @@ Namespace Engines
             Dim lastTransferAtPosition As Location = Nothing
             Dim transferAtPosition As Location = Nothing
             Dim transferDistance As Single = 0
-            Dim balloonLicenseKey As Guid = Guid.Empty
-            Dim lastInBalloon As Boolean = False
+            Dim startFlagToken As Guid = Guid.Empty
+            Dim lastOnGround As Boolean = False
             Dim lastStampUpdate As Date = Now
             Dim onGroundActive As Boolean = False
             Dim onGroundTime As Integer = 0
             Dim onAirTime As Integer = -1
             Dim onGroundDuration As Integer = -1
             Dim setWeatherAfterOnGround As Boolean = False
-            Dim balloonMode As Byte = 0
+            Dim reloadDistanceFactor As Byte = 0
             Dim simulationRate As Byte = 0
 
             Try
@@ -117,13 +117,13 @@ Namespace Engines
                     '.nWait for simulator to start
                     Do
                         '.nGet Flight Sim On Ground Flag
-                        balloonLicenseKey = FsuipcConnector.ReadByte(13157)
+                        startFlagToken = FsuipcConnector.ReadByte(13157)
                         ' Polls the byte at the offset until it reads 0, with the same timeout
                         ' rule as the connection retry.
                         FsuipcConnector.Process()
 
                         '.nIf connection established, exit loop.
-                        If FsuipcConnector.GetByte(balloonLicenseKey) = 0 Then Exit Do
+                        If FsuipcConnector.GetByte(startFlagToken) = 0 Then Exit Do
 
                         '.nCheck time
                         If Now > AutostartTimeOut Then Throw New FsConnector.ConnectionException(Nothing)
@@ -208,7 +208,7 @@ Namespace Engines
 
                         ' A complete reload takes twice RefreshStationDistance, as in
                         ' EspWeatherEngine; the simulation rate does not change it.
-                        balloonMode = 2
+                        reloadDistanceFactor = 2
 
                         '.nCalculate move distance
                         If lastTransferAtPosition Is Nothing = False Then
@@ -228,7 +228,7 @@ Namespace Engines
                         End If
 
                         '.nCheck if current stations are not set, if station limit is exceeded or if on ground and limit exceed one hour
-                        If IsInitialLoadingCompleted = False OrElse transferDistance >= (Fs9EngineConfiguration.RefreshStationDistance * balloonMode) OrElse (OperationMode = EngineOperationMode.DynamicDownload AndAlso EngineConfiguration.UpdateWeatherOnGround AndAlso onGroundDuration >= 600000) Then
+                        If IsInitialLoadingCompleted = False OrElse transferDistance >= (Fs9EngineConfiguration.RefreshStationDistance * reloadDistanceFactor) OrElse (OperationMode = EngineOperationMode.DynamicDownload AndAlso EngineConfiguration.UpdateWeatherOnGround AndAlso onGroundDuration >= 600000) Then
                             '.nAssume that no set situations need to be adjusted
                             setWeatherAfterOnGround = False
 
@@ -246,7 +246,7 @@ Namespace Engines
                             End If
 
                             '.nCheck if too far from current station
-                            If transferDistance >= (Fs9EngineConfiguration.RefreshStationDistance * balloonMode) Then
+                            If transferDistance >= (Fs9EngineConfiguration.RefreshStationDistance * reloadDistanceFactor) Then
                                 CommonConfiguration.LogInformation(String.Format("{0} - Complete the set as too far from last situation", EngineName), EngineName)
                             End If
 
@@ -415,7 +415,7 @@ sendWeatherCode_2:
                         GetAircraftPosition(onGroundActive, onGroundTime, simulationRate)
 
                         '.nCheck if state changed
-                        If lastInBalloon <> onGroundActive Then
+                        If lastOnGround <> onGroundActive Then
                             '.nReset timing counters
                             onAirTime = 0
                             onGroundDuration = 0
@@ -434,7 +434,7 @@ sendWeatherCode_2:
                         End If
 
                         '.nRemember last state
-                        lastInBalloon = onGroundActive
+                        lastOnGround = onGroundActive
                         lastStampUpdate = Now
                     End SyncLock
                 Loop
@@ -498,18 +498,18 @@ sendWeatherCode_2:
         ''' it when stopping.
         ''' </summary>
         Private Sub PerformVisibilityControl(ByVal reopenFsuipc As Boolean)
-            Dim lastBalloonLicenseKey As Double = 0
-            Dim balloonLicenseKey As Guid = Guid.Empty
-            Dim balloonElevation As Double = 0
-            Dim lastVisibility As Double = 0
-            Dim speedBalloonLicenseKey As Guid = Guid.Empty
+            Dim altitude As Double = 0
+            Dim altitudeToken As Guid = Guid.Empty
+            Dim heightAboveStation As Double = 0
+            Dim groundSpeed As Double = 0
+            Dim groundSpeedToken As Guid = Guid.Empty
             Dim visibility As Double = 0
-            Dim visibilityBalloonLicenseKey As Guid = Guid.Empty
+            Dim visibilityToken As Guid = Guid.Empty
             Dim nearestCurrentSituation As WeatherSituation = Nothing
             Dim lastStampUpdated As Date = Now
-            Dim oldBalloonVisibility As Double = -1
-            Dim actualBalloonVisibility As Double = -1
-            Dim newBalloonVisibility As Double = -1
+            Dim oldVisibility As Double = -1
+            Dim actualVisibility As Double = -1
+            Dim newVisibility As Double = -1
             ' MaximumVisibilityLimit is multiplied by 1000; without the limit the ceiling is 40 *
             ' 6000 = 240000.
             Dim maximumVisibility As Double = Fs9EngineConfiguration.MaximumVisibilityLimit * 1000
@@ -564,7 +564,7 @@ sendWeatherCode_2:
                     If IsInitialLoadingCompleted = False Then
                         ' The -1 sentinel makes the first pass after a reload write the target
                         ' directly instead of smoothing from a stale value.
-                        oldBalloonVisibility = -1
+                        oldVisibility = -1
 
                         Continue Do
                     End If
@@ -594,15 +594,15 @@ sendWeatherCode_2:
                             Try
 
                             '.nCollect current position data
-                            balloonLicenseKey = .ReadDouble(24608)
-                            speedBalloonLicenseKey = .ReadDouble(24624)
-                            visibilityBalloonLicenseKey = .ReadInteger(712)
+                            altitudeToken = .ReadDouble(24608)
+                            groundSpeedToken = .ReadDouble(24624)
+                            visibilityToken = .ReadInteger(712)
                             .Process()
 
-                            lastBalloonLicenseKey = .GetDouble(balloonLicenseKey)
-                            lastVisibility = .GetDouble(speedBalloonLicenseKey)
+                            altitude = .GetDouble(altitudeToken)
+                            groundSpeed = .GetDouble(groundSpeedToken)
                             ' The raw integer is divided by 256, e.g. a raw 2560 gives 10.0.
-                            visibility = .GetInteger(visibilityBalloonLicenseKey) / 256.0
+                            visibility = .GetInteger(visibilityToken) / 256.0
 
                             Finally
                               .Unlock()
@@ -610,28 +610,28 @@ sendWeatherCode_2:
 
                             ' Height above the nearest station, converted from metres to feet (1 m
                             ' = 3.2808399 ft); this drives the altitude rule below.
-                            balloonElevation = (lastBalloonLicenseKey - nearestCurrentSituation.Station.Elevation) * 3.2808399
+                            heightAboveStation = (altitude - nearestCurrentSituation.Station.Elevation) * 3.2808399
                         End With
                     End If
 
                     '.nif transferAtPosition = 1000 ft the visibility should be 2000m or nearestCurrentSituation
-                    If balloonElevation <= 1000 Then
-                        actualBalloonVisibility = nearestCurrentSituation.Visibility
+                    If heightAboveStation <= 1000 Then
+                        actualVisibility = nearestCurrentSituation.Visibility
                     Else
                         ' Above 1000 ft visibility grows by 8 per foot, e.g. a station visibility
                         ' of 5000 at 3000 ft gives 5000 + 8 * 2000 = 21000.
-                        actualBalloonVisibility = nearestCurrentSituation.Visibility + (8 * (balloonElevation - 1000))
+                        actualVisibility = nearestCurrentSituation.Visibility + (8 * (heightAboveStation - 1000))
                     End If
 
                     '.nSet the arguments to change the visibility 3000 * 1000 / 8300
-                    If oldBalloonVisibility <> -1 Then
+                    If oldVisibility <> -1 Then
                         '.nGet current timer
                         addedMilliseconds = CType(Now.Subtract(lastStampUpdated).TotalMilliseconds, Integer)
 
                         '.nCheck if I can move visibility
                         If addedMilliseconds >= minimumManipulationInterval Then
                             '.nConvert to nm
-                            distanceInWayY = Math.Abs(lastVisibility) * (addedMilliseconds / 1000.0)
+                            distanceInWayY = Math.Abs(groundSpeed) * (addedMilliseconds / 1000.0)
                             distanceInWayX = Math.Abs(visibility) * (addedMilliseconds / 1000.0)
 
                             '.nThe aircraft is not moving on the way of the YSpeed (Off means stopped)
@@ -648,32 +648,32 @@ sendWeatherCode_2:
 
                             '.nIf result is null a constant is applicated
                             If visibilityRange = 0 Then
-                                visibilityRange = Math.Abs(actualBalloonVisibility - oldBalloonVisibility)
+                                visibilityRange = Math.Abs(actualVisibility - oldVisibility)
                             End If
 
-                            '.nif destination of visibility is less actual than the current at this point that result is added or removed relative balloon visibility
-                            If oldBalloonVisibility <> actualBalloonVisibility Then
-                                If oldBalloonVisibility < actualBalloonVisibility Then
-                                    newBalloonVisibility = oldBalloonVisibility + visibilityRange
-                                    If newBalloonVisibility > actualBalloonVisibility Then newBalloonVisibility = actualBalloonVisibility
+                            '.nif destination of visibility is less actual than the current at this point that result is added or removed relative visibility
+                            If oldVisibility <> actualVisibility Then
+                                If oldVisibility < actualVisibility Then
+                                    newVisibility = oldVisibility + visibilityRange
+                                    If newVisibility > actualVisibility Then newVisibility = actualVisibility
                                 Else
-                                    newBalloonVisibility = oldBalloonVisibility - visibilityRange
-                                    If newBalloonVisibility < actualBalloonVisibility Then newBalloonVisibility = actualBalloonVisibility
+                                    newVisibility = oldVisibility - visibilityRange
+                                    If newVisibility < actualVisibility Then newVisibility = actualVisibility
                                 End If
                             End If
 
                             lastStampUpdated = Now
                         Else
-                            newBalloonVisibility = oldBalloonVisibility
+                            newVisibility = oldVisibility
                         End If
                     Else
                         ' First pass after start or reload: the target is applied without
                         ' smoothing.
-                        newBalloonVisibility = actualBalloonVisibility
+                        newVisibility = actualVisibility
                     End If
 
                     '.nExclude that the visibility are minor or equal of @visibility limit
-                    If Fs9EngineConfiguration.LimitMaximumVisibility = True AndAlso newBalloonVisibility > maximumVisibility Then newBalloonVisibility = maximumVisibility
+                    If Fs9EngineConfiguration.LimitMaximumVisibility = True AndAlso newVisibility > maximumVisibility Then newVisibility = maximumVisibility
 
                     '.nCheck if accessing simulator at stipulated moment.
                     If Date.Now > currentTime Then
@@ -683,7 +683,7 @@ sendWeatherCode_2:
                             Try
 
                             '.nSet new visibility
-                            .WriteDouble(11760, newBalloonVisibility)
+                            .WriteDouble(11760, newVisibility)
 
                             '.nModify simulator values
                             .Process()
@@ -694,7 +694,7 @@ sendWeatherCode_2:
                             End Try
 
                             '.nEliminate enqueued small changes
-                            oldBalloonVisibility = newBalloonVisibility
+                            oldVisibility = newVisibility
 
                             '.nIncrease Query time
                             currentTime = Date.Now.AddMilliseconds(FsuipcEngineConfiguration.CommunicationDelay)
