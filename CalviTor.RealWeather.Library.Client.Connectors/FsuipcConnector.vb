@@ -1,5 +1,6 @@
 Imports CalviTor.RealWeather.Library.Common.Environment
 Imports CalviTor.RealWeather.Library.Common.Data.Weather.Phenomena
+Imports CalviTor.RealWeather.Library.Common.Supporters
 Imports FSUIPC
 Imports System.Threading
 Imports System.Windows.Forms
@@ -1293,7 +1294,7 @@ Public Class FsuipcConnector
         If pTransferHighAltitudeWindsAndTemperatures Then WriteInteger(&HC834, lWindLayers.Count + 1) Else WriteInteger(&HC834, 1)
         ' IIf evaluates both branches and returns Object, which CUShort converts with
         ' rounding. A negative minimum altitude writes 0. For example, 3281 feet gives 1000.
-        WriteUShort(&HC838, CUShort(IIf(liMinimumAltitude >= 0, liMinimumAltitude / 3.2808399D, 0)))
+        WriteUShort(&HC838, CUShort(IIf(liMinimumAltitude >= 0, liMinimumAltitude / GeographicalSupporter.FeetByMeters, 0)))
 
         WriteShort(&HC83A, CShort(Convert.ToInt32(laCloudCondition(12))))
         WriteShort(&HC83C, 0)
@@ -1310,7 +1311,7 @@ Public Class FsuipcConnector
                 If Convert.ToInt32(laWindLayer(0)) > liMinimumAltitude + 1000 Then
                     ' Feet to metres: 3281 gives 1000. Convert.ToUInt16 rounds to nearest and
                     ' throws OverflowException for negative or too-large values.
-                    WriteUShort(lOffset, Convert.ToUInt16(Convert.ToInt32(laWindLayer(0)) / 3.2808399D))
+                    WriteUShort(lOffset, Convert.ToUInt16(Convert.ToInt32(laWindLayer(0)) / GeographicalSupporter.FeetByMeters))
                     WriteShort(lOffset + 2, CShort(Convert.ToInt32(laWindLayer(1))))
                     WriteShort(lOffset + 4, 0S)
                     WriteShort(lOffset + 6, CShort(Convert.ToInt32(laWindLayer(1))))
@@ -1323,7 +1324,7 @@ Public Class FsuipcConnector
         ' First() throws InvalidOperationException when section 2 is empty, so at least one
         ' wind layer is required. The first layer's altitude minus 50 is converted from feet
         ' to metres; for example, 1050 gives 305.
-        WriteUShort(&HC8FC, Convert.ToUInt16((Convert.ToInt32(lWindLayers.First()(0)) - 50) / 3.2808399D))
+        WriteUShort(&HC8FC, Convert.ToUInt16((Convert.ToInt32(lWindLayers.First()(0)) - 50) / GeographicalSupporter.FeetByMeters))
         WriteUShort(&HC8FE, CUShort(Convert.ToInt32(laCloudCondition(4))))
         ' Convert.ToBoolean expects "True" or "False" text. The difference of fields 6 and 4
         ' must not be negative, or CUShort overflows.
@@ -1338,7 +1339,7 @@ Public Class FsuipcConnector
             lOffset = &HC90C
             For Each laWindLayer As String() In lWindLayers
                 If Convert.ToInt32(laWindLayer(0)) > liMinimumAltitude + 1000 Then
-                    WriteUShort(lOffset, Convert.ToUInt16(Convert.ToInt32(laWindLayer(0)) / 3.2808399D))
+                    WriteUShort(lOffset, Convert.ToUInt16(Convert.ToInt32(laWindLayer(0)) / GeographicalSupporter.FeetByMeters))
                     WriteUShort(lOffset + 2, CUShort(Convert.ToInt32(laWindLayer(3)))) 'wind speed
                     WriteUShort(lOffset + 4, 0US)
                     ' Multiplying by 182 scales degrees to 16-bit units. For example, 270
@@ -1365,7 +1366,7 @@ Public Class FsuipcConnector
             ' Division binds tighter than addition, so only laCloudLayer(1) is divided by
             ' 3.2808399 before liCloudBaseAltitude is added. A negative result is clamped to
             ' zero below so CUShort cannot overflow.
-            lMMI = Convert.ToInt32(liCloudBaseAltitude + Convert.ToInt32(laCloudLayer(1)) / 3.2808399D)
+            lMMI = Convert.ToInt32(liCloudBaseAltitude + Convert.ToInt32(laCloudLayer(1)) / GeographicalSupporter.FeetByMeters)
             If lMMI < 0 Then lMMI = 0
             WriteUShort(lOffset + 2, CUShort(lMMI))
             WriteUShort(lOffset + 4, 0US)

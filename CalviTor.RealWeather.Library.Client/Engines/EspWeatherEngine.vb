@@ -1009,13 +1009,13 @@ Namespace Engines
                     ' station. The altitude comes in feet and is written as meters above the
                     ' station. Example: for a station at 500 m and a layer at 10000 ft, the
                     ' threshold is 2625 ft and the layer is written as F2548.
-                    If lWindTemperatureLayer.Altitude > (pSituation.Station.Elevation + 300) * 3.2808399D Then
+                    If lWindTemperatureLayer.Altitude > (pSituation.Station.Elevation + 300) * GeographicalSupporter.FeetByMeters Then
                         If EspEngineConfiguration.WeatherMode = "SmoothLayers" Then
                             lMetar &= Space(1) & lWindTemperatureLayer.WindDirection.ToString("D3")
                             lMetar &= lWindTemperatureLayer.WindSpeed.ToString
-                            lMetar &= ",F" & Convert.ToInt32(lWindTemperatureLayer.Altitude / 3.2808399D - pSituation.Station.Elevation)
+                            lMetar &= ",F" & Convert.ToInt32(lWindTemperatureLayer.Altitude / GeographicalSupporter.FeetByMeters - pSituation.Station.Elevation)
                         Else
-                            lMetar &= ",F" & Convert.ToInt32(lWindTemperatureLayer.Altitude / 3.2808399D - pSituation.Station.Elevation)
+                            lMetar &= ",F" & Convert.ToInt32(lWindTemperatureLayer.Altitude / GeographicalSupporter.FeetByMeters - pSituation.Station.Elevation)
                         End If
                         If EspEngineConfiguration.TransferHighAltitudeTurbulence Then
                             ' Add turbulence.
@@ -1069,7 +1069,7 @@ Namespace Engines
             ' converted to meters, and 500 m is added because the layer starts at -500 m. Example:
             ' a center of 1000 ft gives 305 + 500 = 805 m, so the ground layer spans -500 to 305
             ' m.
-            lLastLayerBoundary = Convert.ToInt32(lSituationVisibilityList.VisibilityLayerCenter / 3.2808399D + 500)
+            lLastLayerBoundary = Convert.ToInt32(lSituationVisibilityList.VisibilityLayerCenter / GeographicalSupporter.FeetByMeters + 500)
             lCloudLayers.Add(New VisibilityLayer(-500, lLastLayerBoundary, lGroundVisibility, Me.visibilityLayers.Item(lGroundVisibility)))
 
             lVisibilityLayerIndex += 1
@@ -1142,7 +1142,7 @@ Namespace Engines
                                 ' to Integer by the implicit conversion. Example: bases 2000 and
                                 ' 2900 ft give 2050 to 3700 ft, stored as 625 to 1128 m. Only runs
                                 ' of at least two overcast stratus layers produce a band.
-                                lVisibilityChanges.Add(lVisibilityLayerStartBase / 3.2808399D, (lLastCloudLayer.CloudBase + 800) / 3.2808399D)
+                                lVisibilityChanges.Add(lVisibilityLayerStartBase / GeographicalSupporter.FeetByMeters, (lLastCloudLayer.CloudBase + 800) / GeographicalSupporter.FeetByMeters)
                             End If
                             lIsVisibilityLayerStarted = False
                         End If
@@ -1158,7 +1158,7 @@ Namespace Engines
                 ' A run still open after the highest layer is closed here. Its top is 800 ft above
                 ' the highest base.
                 If lIsVisibilityLayerStarted AndAlso lVisibilityLayersCount > 1 Then
-                    lVisibilityChanges.Add(lVisibilityLayerStartBase / 3.2808399D, (lSortedCloudLayers.Last.CloudBase + 800) / 3.2808399D)
+                    lVisibilityChanges.Add(lVisibilityLayerStartBase / GeographicalSupporter.FeetByMeters, (lSortedCloudLayers.Last.CloudBase + 800) / GeographicalSupporter.FeetByMeters)
                 End If
 
                 If lVisibilityChanges.Count > 0 Then
@@ -1386,7 +1386,7 @@ Namespace Engines
             If EspEngineConfiguration.TransferHighAltitudeWindsAndTemperatures AndAlso pSituation.WindTemperatureLayers.Count > 0 Then
 
                 For Each lWindTemperatureLayer As WindTemperatureLayer In pSituation.WindTemperatureLayers
-                    If lWindTemperatureLayer.Altitude > (pSituation.Station.Elevation + 300) * 3.2808399D Then
+                    If lWindTemperatureLayer.Altitude > (pSituation.Station.Elevation + 300) * GeographicalSupporter.FeetByMeters Then
                         ' Add temperature.
                         If lWindTemperatureLayer.Temperature < 0 Then
                             lMetar &= "M"
@@ -1398,7 +1398,7 @@ Namespace Engines
                             lMetar &= "M"
                         End If
                         lMetar &= Math.Abs(lWindTemperatureLayer.Temperature).ToString("D2")
-                        lMetar &= ",F" & Convert.ToInt32(lWindTemperatureLayer.Altitude / 3.2808399D - pSituation.Station.Elevation) & Space(1)
+                        lMetar &= ",F" & Convert.ToInt32(lWindTemperatureLayer.Altitude / GeographicalSupporter.FeetByMeters - pSituation.Station.Elevation) & Space(1)
                     End If
                 Next
 
@@ -1558,7 +1558,7 @@ Namespace Engines
             For Each lCloudLayer As CloudLayer In pSituation.SortedCloudLayers
                 ' The first layer in SortedCloudLayers whose base, in feet, is at or below
                 ' MaximumLowestVisibilityLayerHeight, converted from meters, becomes the center.
-                If lCloudLayer.CloudBase <= EspEngineConfiguration.MaximumLowestVisibilityLayerHeight * 3.2808399D Then
+                If lCloudLayer.CloudBase <= EspEngineConfiguration.MaximumLowestVisibilityLayerHeight * GeographicalSupporter.FeetByMeters Then
                     lSituationVisibility.VisibilityLayerCenter = lCloudLayer.CloudBase
                     Exit For
                 End If
@@ -1572,12 +1572,12 @@ Namespace Engines
                 ' for example, 100 m gives 328 ft.
                 lSituationVisibility.VisibilityLayerCenter = 400 * pSituation.Spread
                 If lSituationVisibility.VisibilityLayerCenter = Nothing Then
-                    lSituationVisibility.VisibilityLayerCenter = Convert.ToInt32(lSmoothLayerDepth * 3.2808399D)
+                    lSituationVisibility.VisibilityLayerCenter = Convert.ToInt32(lSmoothLayerDepth * GeographicalSupporter.FeetByMeters)
                 End If
                 ' Either fallback is capped at MaximumLowestVisibilityLayerHeight. That setting is
                 ' in meters and is compared here in feet.
-                If lSituationVisibility.VisibilityLayerCenter > 3.2808399D * EspEngineConfiguration.MaximumLowestVisibilityLayerHeight Then
-                    lSituationVisibility.VisibilityLayerCenter = Convert.ToInt32(EspEngineConfiguration.MaximumLowestVisibilityLayerHeight * 3.2808399D)
+                If lSituationVisibility.VisibilityLayerCenter > GeographicalSupporter.FeetByMeters * EspEngineConfiguration.MaximumLowestVisibilityLayerHeight Then
+                    lSituationVisibility.VisibilityLayerCenter = Convert.ToInt32(EspEngineConfiguration.MaximumLowestVisibilityLayerHeight * GeographicalSupporter.FeetByMeters)
                 End If
             End If
 
@@ -1594,7 +1594,7 @@ Namespace Engines
             ' current visibility and the threshold, measured above the visibility center. Example:
             ' threshold at step index 5, visibility at index 2, depth 100 m, visibility center
             ' 1000 ft: 3 × 100 × 3.2808 + 1000 = 1984 ft.
-            lSituationVisibility.LowVisibilityCloudLayerCenter = Convert.ToInt32((Me.GetVisibilityLayerNearestIndex(EspEngineConfiguration.LowVisibilityCloudLayerVisibility) - Me.GetVisibilityLayerNearestIndex(pSituation.Visibility)) * lSmoothLayerDepth * 3.2808399D + lSituationVisibility.VisibilityLayerCenter)
+            lSituationVisibility.LowVisibilityCloudLayerCenter = Convert.ToInt32((Me.GetVisibilityLayerNearestIndex(EspEngineConfiguration.LowVisibilityCloudLayerVisibility) - Me.GetVisibilityLayerNearestIndex(pSituation.Visibility)) * lSmoothLayerDepth * GeographicalSupporter.FeetByMeters + lSituationVisibility.VisibilityLayerCenter)
 
             For Each lCloudLayer As CloudLayer In pSituation.SortedCloudLayers
                 ' The first layer within 400 ft of that center decides. A stratus layer is used as

@@ -610,7 +610,7 @@ sendWeatherCode_2:
 
                             ' Height above the nearest station, converted from metres to feet (1 m
                             ' = 3.2808399 ft); this drives the altitude rule below.
-                            heightAboveStation = (altitude - nearestCurrentSituation.Station.Elevation) * 3.2808399
+                            heightAboveStation = (altitude - nearestCurrentSituation.Station.Elevation) * GeographicalSupporter.FeetByMeters
                         End With
                     End If
 

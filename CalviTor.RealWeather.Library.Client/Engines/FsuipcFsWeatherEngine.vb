@@ -221,7 +221,7 @@ Namespace Engines
                   ' is 984.25 - 10 = 974. _altitude drives the turbulence band and the 1000 and
                   ' 2000 ft limits. The unadjusted _aircraftAltitude drives GetWind and the 10000
                   ' ft limit.
-                  _aircraftAltitude = _aircraftAltitude * 3.2808399
+                  _aircraftAltitude = _aircraftAltitude * GeographicalSupporter.FeetByMeters
                   _altitude = CInt(_aircraftAltitude - _barometer / 80)
                 End With
               End If
@@ -729,37 +729,37 @@ _NaturalWind:
           If _nextLayerBase <= pLayer.CloudBase + 500 Then
             ' Assigning to UShort rounds to the nearest whole metre and throws OverflowException
             ' outside 0 to 65535.
-            coverage = _nextLayerBase / 3.2808399D
+            coverage = _nextLayerBase / GeographicalSupporter.FeetByMeters
           Else
-            coverage = (pLayer.CloudBase + 500) / 3.2808399D
+            coverage = (pLayer.CloudBase + 500) / GeographicalSupporter.FeetByMeters
           End If
 
         Case CloudType.Altocumulus, CloudType.Altostratus
           If _nextLayerBase <= pLayer.CloudBase + 4000 Then
-            coverage = _nextLayerBase / 3.2808399D
+            coverage = _nextLayerBase / GeographicalSupporter.FeetByMeters
           Else
-            coverage = (pLayer.CloudBase + 4000) / 3.2808399D
+            coverage = (pLayer.CloudBase + 4000) / GeographicalSupporter.FeetByMeters
           End If
 
         Case CloudType.SurfaceStratus
           If _nextLayerBase <= pLayer.CloudBase + 3000 Then
-            coverage = _nextLayerBase / 3.2808399D
+            coverage = _nextLayerBase / GeographicalSupporter.FeetByMeters
           Else
-            coverage = (pLayer.CloudBase + 3000) / 3.2808399D
+            coverage = (pLayer.CloudBase + 3000) / GeographicalSupporter.FeetByMeters
           End If
 
         Case CloudType.Cumulonimbus
           If _nextLayerBase <= pLayer.CloudBase + 2000 Then
-            coverage = _nextLayerBase / 3.2808399D
+            coverage = _nextLayerBase / GeographicalSupporter.FeetByMeters
           Else
-            coverage = (pLayer.CloudBase + 2000) / 3.2808399D
+            coverage = (pLayer.CloudBase + 2000) / GeographicalSupporter.FeetByMeters
           End If
 
         Case Else
           If _nextLayerBase <= pLayer.CloudBase + 1000 Then
-            coverage = _nextLayerBase / 3.2808399D
+            coverage = _nextLayerBase / GeographicalSupporter.FeetByMeters
           Else
-            coverage = (pLayer.CloudBase + 1000) / 3.2808399D
+            coverage = (pLayer.CloudBase + 1000) / GeographicalSupporter.FeetByMeters
           End If
 
       End Select

@@ -1198,7 +1198,7 @@ Public Class FlightPlan
                 lDestinationWaypoint.Latitude = lStation.Latitude
                 lDestinationWaypoint.Longitude = lStation.Longitude
                 ' 3.2808399 is feet per metre.
-                lDestinationWaypoint.Altitude = lStation.Elevation * 3.2808399D
+                lDestinationWaypoint.Altitude = lStation.Elevation * GeographicalSupporter.FeetByMeters
                 lDestinationWaypoint.Sequence = lDestinationWaypoint.Altitude
 
             End If

@@ -258,7 +258,7 @@ Namespace Data.Planning
         ' Uses the station elevation only when aCounter is 3 or less after the lookup; otherwise
         ' the altitude stays 0.
         If aCounter <= 3 Then
-          aWaypoint.Altitude = Convert.ToInt32(aWeatherSituation.Station.Elevation * 3.2808399D)
+          aWaypoint.Altitude = Convert.ToInt32(aWeatherSituation.Station.Elevation * GeographicalSupporter.FeetByMeters)
         End If
         ' OriginalAltitude is kept equal to Altitude, because ApplyProfile resets every waypoint
         ' to it.
@@ -272,7 +272,7 @@ Namespace Data.Planning
         aWaypoint.Altitude = 0
         aWaypoint.OriginalAltitude = 0
         If aCounter <= 3 Then
-          aWaypoint.Altitude = Convert.ToInt32(aWeatherSituation.Station.Elevation * 3.2808399D)
+          aWaypoint.Altitude = Convert.ToInt32(aWeatherSituation.Station.Elevation * GeographicalSupporter.FeetByMeters)
         End If
         aWaypoint.OriginalAltitude = aWaypoint.Altitude
       End If
@@ -420,7 +420,7 @@ Namespace Data.Planning
             aArrWaypoint.Latitude = aStation.Latitude
             aArrWaypoint.Longitude = aStation.Longitude
             ' Elevation is converted from metres to feet, so 100 m becomes 328 ft.
-            aArrWaypoint.Altitude = Convert.ToInt32(aStation.Elevation * 3.2808399D)
+            aArrWaypoint.Altitude = Convert.ToInt32(aStation.Elevation * GeographicalSupporter.FeetByMeters)
             aArrWaypoint.OriginalAltitude = aArrWaypoint.Altitude
           End If
         End If

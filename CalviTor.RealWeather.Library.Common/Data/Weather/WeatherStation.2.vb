@@ -27,7 +27,7 @@ Namespace Data.Weather
 				' Converts metres to feet and narrows the result back to Short, so 1000 m gives
 				' 3280.84, stored as 3281. Above about 9987 m the result exceeds 32767 and the
 				' conversion throws OverflowException.
-				Return (Elevation * 3.2808399D)
+				Return (Elevation * Supporters.GeographicalSupporter.FeetByMeters)
 			End Get
 		End Property
 

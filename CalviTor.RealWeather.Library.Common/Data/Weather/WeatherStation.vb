@@ -116,7 +116,7 @@ Namespace Data.Weather
                 ' Metres times 3.2808399, and CShort rounds to the nearest whole foot: 100 m gives
                 ' 328.08, which becomes 328. An elevation above 9987 m exceeds 32767 feet and
                 ' makes CShort throw an OverflowException.
-                Return CShort(Me.Elevation * 3.2808399D)
+                Return CShort(Me.Elevation * Supporters.GeographicalSupporter.FeetByMeters)
             End Get
         End Property
 
