@@ -228,7 +228,7 @@ Public Class FlightPlan
         Dim lFlightPlan As FlightPlan = Nothing
         Dim lWaypoint As FlightPlanWaypoint = Nothing
         Dim lSituation As WeatherSituation = Nothing
-        Dim lDummyInteger As Integer = 0
+        Dim lNearestDistance As Integer = 0
 
         Select Case DetectFormat(pFilePath)
 
@@ -254,14 +254,14 @@ Public Class FlightPlan
         lWaypoint = lFlightPlan.Waypoints.First
 
         ' Integer.MinValue means the file gave no altitude. The endpoint falls back to 0, or to
-        ' the nearest station's elevation unless lDummyInteger ends above 3 after the lookup.
+        ' the nearest station's elevation unless lNearestDistance ends above 3 after the lookup.
         If lWaypoint.Altitude = Integer.MinValue Then
 
-            lSituation = DirectCast(GeographicalSupporter.GetNearestLocation(lWaypoint, pCollection.Situations, -1, -1, -1, lDummyInteger), WeatherSituation)
+            lSituation = DirectCast(GeographicalSupporter.GetNearestLocation(lWaypoint, pCollection.Situations, -1, -1, -1, lNearestDistance), WeatherSituation)
             lWaypoint.Altitude = 0
             lWaypoint.Sequence = 0
 
-            If lDummyInteger <= 3 Then
+            If lNearestDistance <= 3 Then
                 lWaypoint.Altitude = lSituation.Station.ElevationFeet
             End If
 
@@ -275,11 +275,11 @@ Public Class FlightPlan
 
         If lWaypoint.Altitude = Integer.MinValue Then
 
-            lSituation = DirectCast(GeographicalSupporter.GetNearestLocation(lWaypoint, pCollection.Situations, -1, -1, -1, lDummyInteger), WeatherSituation)
+            lSituation = DirectCast(GeographicalSupporter.GetNearestLocation(lWaypoint, pCollection.Situations, -1, -1, -1, lNearestDistance), WeatherSituation)
             lWaypoint.Altitude = 0
             lWaypoint.Sequence = 0
 
-            If lDummyInteger <= 3 Then
+            If lNearestDistance <= 3 Then
                 lWaypoint.Altitude = lSituation.Station.ElevationFeet
             End If
 
