@@ -189,14 +189,16 @@ Namespace Bridges
         Public Sub SilentBridgeTimesOutAfterTheBridgeTimeOut()
             Dim lListener As New TcpListener(IPAddress.Loopback, 0)
             Dim lPort As Integer
+            Dim lDataConnection As TcpClient = Nothing
             lListener.Start()
             lPort = CType(lListener.LocalEndpoint, IPEndPoint).Port
-            ' Answers get_port with its own port, then takes the data connection and never replies.
+            ' Answers get_port with its own port, then takes the data connection and never replies; the connection is
+            ' kept, or its collection would close it and end the wait early.
             Dim lServer As New Thread(Sub()
                                           Dim lStream As NetworkStream = lListener.AcceptTcpClient().GetStream()
                                           Call New StreamReader(lStream).ReadLine()
                                           Call New StreamWriter(lStream) With {.AutoFlush = True}.WriteLine(lPort)
-                                          lListener.AcceptTcpClient()
+                                          lDataConnection = lListener.AcceptTcpClient()
                                       End Sub) With {.IsBackground = True}
             lServer.Start()
 
@@ -204,6 +206,7 @@ Namespace Bridges
             Dim lError As Exception = Assert.Throws(Of FsConnector.ConnectionException)(Sub() Call New FsuipcConnector(True, "127.0.0.1", lPort.ToString, Nothing, 1).Open("Fs9", 5))
             Assert.IsType(Of IOException)(lError.InnerException.InnerException)
             Assert.InRange(lWatch.ElapsedMilliseconds, 900, 15000)
+            lDataConnection.Close()
             lListener.Stop()
         End Sub
 
