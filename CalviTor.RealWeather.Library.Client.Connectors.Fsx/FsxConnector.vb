@@ -747,14 +747,6 @@ Public Class FsxConnector
         End Select
     End Sub
 
-    Private Function GetFreeMenuItemEventId() As MenuItem
-        Dim eventId As Integer = Me.MenuItemsByEventId.Count
-        While Me.MenuItemsByEventId.ContainsKey(CType(eventId, MenuItem))
-            eventId += 1
-        End While
-        Return CType(eventId, MenuItem)
-    End Function
-
     Private Shared Function BlendRadarColor(ByVal pDensity As Integer) As System.Drawing.Color
         Dim clear As System.Drawing.Color = System.Drawing.Color.LightBlue
         Return System.Drawing.Color.FromArgb(clear.R * (255 - pDensity) \ 255, clear.G * (255 - pDensity) \ 255, clear.B * (255 - pDensity) \ 255)

@@ -489,10 +489,7 @@ Public Class P3dV14Connector
             Else
                 ' The new event ID starts at the current number of items and moves past any ID
                 ' still in use, so with items 0, 1 and 2 registered the next one gets 3.
-                lNewMenuItem = MenuItemsByEventId.Count
-                Do While MenuItemsByEventId.ContainsKey(lNewMenuItem)
-                    lNewMenuItem = CType(lNewMenuItem + 1, MenuItem)
-                Loop
+                lNewMenuItem = GetFreeMenuItemEventId()
                 Connection.MenuAddItem(pText, lNewMenuItem, 0)
                 ' A key or ID that is already present makes Add throw after the item is
                 ' already in the simulator menu. The caller then gets a
@@ -514,10 +511,7 @@ Public Class P3dV14Connector
             If PrimaryNetworkBridgeClient IsNot Nothing Then
                 PrimaryNetworkBridgeClient.Esp_AddSubMenuItem(pMainMenuKey, pKey, pText)
             Else
-                lNewMenuItem = MenuItemsByEventId.Count
-                Do While MenuItemsByEventId.ContainsKey(lNewMenuItem)
-                    lNewMenuItem = CType(lNewMenuItem + 1, MenuItem)
-                Loop
+                lNewMenuItem = GetFreeMenuItemEventId()
                 ' An unknown parent key throws KeyNotFoundException, which ends in a
                 ' CommunicationException.
                 lParentMenuItem = MenuItemsByKey(pMainMenuKey)

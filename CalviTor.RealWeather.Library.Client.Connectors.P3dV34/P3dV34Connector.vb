@@ -444,7 +444,7 @@ Public Class P3dV34Connector
                 ' The new event id is the first unused id from the current number of registered
                 ' items upward, so ids start at 0 after Connect clears both maps. Dictionary.Add
                 ' throws on a duplicate key or id, which reaches the caller as CommunicationException.
-                vMenuItem = NextMenuEventId()
+                vMenuItem = GetFreeMenuItemEventId()
                 FsConnection.MenuAddItem(pText, vMenuItem, 0)
                 MenuItemsByEventId.Add(vMenuItem, pKey)
                 MenuItemsByKey.Add(pKey, vMenuItem)
@@ -462,7 +462,7 @@ Public Class P3dV34Connector
             If PrimaryNetworkBridgeClient IsNot Nothing Then
                 PrimaryNetworkBridgeClient.Esp_AddSubMenuItem(pMainMenuKey, pKey, pText)
             Else
-                vMenuItem = NextMenuEventId()
+                vMenuItem = GetFreeMenuItemEventId()
                 ' The parent key must already be registered. Otherwise the lookup throws and the
                 ' sub-item is not added.
                 vSubMenuItem = MenuItemsByKey(pMainMenuKey)
@@ -475,14 +475,6 @@ Public Class P3dV34Connector
             Throw New CommunicationException(pException)
         End Try
     End Sub
-
-    Private Function NextMenuEventId() As EspConnector.MenuItem
-        Dim vEventId As Integer = MenuItemsByEventId.Count
-        Do While MenuItemsByEventId.ContainsKey(CType(vEventId, EspConnector.MenuItem))
-            vEventId += 1
-        Loop
-        Return CType(vEventId, EspConnector.MenuItem)
-    End Function
 
     Public Overrides Sub DeleteMenuItem(pKey As String)
         Dim vMenuItem As New EspConnector.MenuItem

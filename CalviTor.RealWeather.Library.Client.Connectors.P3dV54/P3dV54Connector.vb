@@ -514,10 +514,7 @@ Public Class P3dV54Connector
 
                 ' The new ID starts at the current count and moves past any ID still in use,
                 ' so after Connect clears the maps the IDs start at 0.
-                ItemNum = MenuItemsByEventId.Count
-                Do While MenuItemsByEventId.ContainsKey(ItemNum)
-                    ItemNum = CType(ItemNum + 1, MenuItem)
-                Loop
+                ItemNum = GetFreeMenuItemEventId()
                 Fsx.MenuAddItem(pText, ItemNum, 0)
 
                 MenuItemsByEventId.Add(ItemNum, pKey)
@@ -538,10 +535,7 @@ Public Class P3dV54Connector
                 PrimaryNetworkBridgeClient.Esp_AddSubMenuItem(pMainMenuKey, pKey, pText)
             Else
 
-                SubItemNum = MenuItemsByEventId.Count
-                Do While MenuItemsByEventId.ContainsKey(SubItemNum)
-                    SubItemNum = CType(SubItemNum + 1, MenuItem)
-                Loop
+                SubItemNum = GetFreeMenuItemEventId()
                 ' The parent must already be registered, because its key is looked up to find
                 ' its ID.
                 ItemNum = MenuItemsByKey.Item(pMainMenuKey)

@@ -133,6 +133,18 @@ End Sub
 #Region " Mid-Level Procedures "
 
 ''' <summary>
+''' The event id for a new menu item: the number of registered items, or the next id above it
+''' that no registered item still uses.
+''' </summary>
+Protected Function GetFreeMenuItemEventId() As MenuItem
+    Dim vEventId As Integer = Me.MenuItemsByEventId.Count
+    Do While Me.MenuItemsByEventId.ContainsKey(CType(vEventId, MenuItem))
+        vEventId += 1
+    Loop
+    Return CType(vEventId, MenuItem)
+End Function
+
+''' <summary>
 ''' Polls every 20 ms. Int32.MinValue means "use SimConnectTimeOut". For a timeout of 100,
 ''' passes run at 0, 20 … 100, six in all, about 120 ms, before TimeOutException. Any other
 ''' negative value throws at once.
