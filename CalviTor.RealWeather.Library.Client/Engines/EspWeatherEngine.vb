@@ -90,7 +90,7 @@ Namespace Engines
             ''' <remarks></remarks>
             Friend Function GetStringRepresentation() As String
                 ' Example: "N02800" at 625 m, 503 m deep, gives "N02800,L625,503".
-                Return Me.MetarVisibility & ",L" & Me.LowerBoundary.ToString("N0") & "," & Me.Depth.ToString("N0")
+                Return Me.MetarVisibility & ",L" & Me.LowerBoundary.ToString("0") & "," & Me.Depth.ToString("0")
             End Function
 
         End Structure
@@ -1462,7 +1462,8 @@ Namespace Engines
             Dim lCloudLayers As Integer = 0
             ' Lower-cased so the codes written by GetMetarCloudType match whatever their case.
             ' Every 4-character window is checked, so a report shorter than 4 characters returns
-            ' 0.
+            ' 0. A window holds the space, the coverage and the first two letters of the code, so
+            ' the codes are told apart by those two letters.
             Dim lMetar As String = pMetarReport.ToLower
             Dim lPart As String = ""
             Dim lCloudType As String
@@ -1471,7 +1472,7 @@ Namespace Engines
                 lPart = lMetar.Substring(lCount, 4)
                 If lPart.StartsWith(Space(1)) Then
                     lCloudType = lPart.Substring(2)
-                    If lCloudType = "cum" OrElse lCloudType = "tcu" OrElse lCloudType = "sky" OrElse lCloudType = "nu" Then
+                    If lCloudType = "cu" OrElse lCloudType = "tc" OrElse lCloudType = "sk" OrElse lCloudType = "nu" Then
                         lCloudLayers += 1
                     End If
                 End If

@@ -98,12 +98,17 @@ Namespace Engines
         <InlineData("P3DV5.4")>
         Public Sub EspEngineCreatesTheStationsAndSetsTheirWeather(pKey As String)
             Dim lEngine As New EspWeatherEngine(pKey) With {.WeatherCollection = mCollection}
+            mCollection.Situations(0)(0).CloudLayers(0).CloudType = Phenomena.CloudType.Stratocumulus
 
             lEngine.Start(mRecipient)
             Assert.True(mRecipient.WaitFor("InitialWeatherSetCompleted"))
             Assert.Equal({"LSZB", "LSZH"}, Simulator.Stations.Keys.OrderBy(Function(q) q))
             Assert.True(Simulator.Observations.Values.Any(Function(q) q.StartsWith("LSZH")))
             Assert.False(Simulator.Observations.Values.Any(Function(q) q.StartsWith("EGLL")))
+            ' The visibility layers are written as "...,L<lower boundary>,<depth>", with no group separators.
+            Assert.DoesNotMatch(",L\d+,\d+,\d", Simulator.Observations.Values.First(Function(q) q.StartsWith("LSZH")))
+            ' The smoothing pass counts the layers read back; a count that differs sends the weather again.
+            Assert.Equal(1, CInt(GetType(EspWeatherEngine).GetMethod("GetExtendedMetarCloudLayerCount", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lEngine, {Simulator.Observations.Values.First(Function(q) q.StartsWith("LSZH"))})))
             Assert.Equal({"CalviTor Real Weather", "Refresh Weather"}, Simulator.MenuItems)
 
             ' A click on the menu item sets the weather again.
