@@ -84,11 +84,11 @@ Public Class P3dV34Connector
                         ' fields, because RegisterDataDefineStruct maps the returned block onto
                         ' the structure in sequence. Reordering, adding or removing a line here
                         ' must be matched in the structure.
-                        .AddToDataDefinition(DataDefinition.AircraftPosition, "Ambient Wind Direction", "degrees", SIMCONNECT_DATATYPE.FLOAT64, Nothing, SimConnect.SIMCONNECT_UNUSED)
-                        .AddToDataDefinition(DataDefinition.AircraftPosition, "Ambient Wind Velocity", "degrees", SIMCONNECT_DATATYPE.FLOAT64, Nothing, SimConnect.SIMCONNECT_UNUSED)
-                        .AddToDataDefinition(DataDefinition.AircraftPosition, "Ambient Temperature", "celsius", SIMCONNECT_DATATYPE.FLOAT64, Nothing, SimConnect.SIMCONNECT_UNUSED)
-                        .AddToDataDefinition(DataDefinition.AircraftPosition, "Ambient Pressure", "millibars", SIMCONNECT_DATATYPE.INT32, Nothing, SimConnect.SIMCONNECT_UNUSED)
-                        .AddToDataDefinition(DataDefinition.AircraftPosition, "Ambient Metar String", "knots", SIMCONNECT_DATATYPE.FLOAT64, Nothing, SimConnect.SIMCONNECT_UNUSED)
+                        .AddToDataDefinition(DataDefinition.AircraftPosition, "Plane Latitude", "degrees", SIMCONNECT_DATATYPE.FLOAT64, Nothing, SimConnect.SIMCONNECT_UNUSED)
+                        .AddToDataDefinition(DataDefinition.AircraftPosition, "Plane Longitude", "degrees", SIMCONNECT_DATATYPE.FLOAT64, Nothing, SimConnect.SIMCONNECT_UNUSED)
+                        .AddToDataDefinition(DataDefinition.AircraftPosition, "Plane Altitude", "feet", SIMCONNECT_DATATYPE.FLOAT64, Nothing, SimConnect.SIMCONNECT_UNUSED)
+                        .AddToDataDefinition(DataDefinition.AircraftPosition, "Sim On Ground", "bool", SIMCONNECT_DATATYPE.INT32, Nothing, SimConnect.SIMCONNECT_UNUSED)
+                        .AddToDataDefinition(DataDefinition.AircraftPosition, "Ground Velocity", "knots", SIMCONNECT_DATATYPE.FLOAT64, Nothing, SimConnect.SIMCONNECT_UNUSED)
                         FsConnection.RegisterDataDefineStruct(Of AircraftPosition)(EspConnector.DataDefinition.AircraftPosition)
                     End With
                 End If

@@ -45,6 +45,16 @@ Namespace Connectors
     End Sub
 
     <Fact>
+    Public Sub P3dV34ConnectorReadsTheAircraft()
+      mConnector = New P3dV34.P3dV34Connector(False)
+      Simulator.ServerVersion = 25 : Simulator.Latitude = 51.5 : Simulator.Longitude = -0.25 : Simulator.OnGround = False : Simulator.GroundSpeed = 120
+      mConnector.Connect(5)
+      Assert.Equal(New PointF(51.5F, -0.25F), mConnector.GetAircraftPosition())
+      Assert.False(mConnector.IsAircraftOnGround())
+      Assert.Equal(120, mConnector.GetAircraftGroundSpeed())
+    End Sub
+
+    <Fact>
     Public Sub SetsTheUpdateRateAndCreatesAndRemovesStations()
       mConnector.Connect(5)
       mConnector.SetDynamicUpdateRate(0)
