@@ -230,11 +230,11 @@ Public Class Fs9SettingsPanel
     End Sub
 
     ''' <summary>
-    ''' Nothing is saved while the port text is not numeric. Otherwise every field is written before
+    ''' Nothing is saved while the port text is not a whole number. Otherwise every field is written before
     ''' the single save below.
     ''' </summary>
     Private Sub ButtonSaveValues_Click(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkNext.LinkClicked
-        If IsNumeric(TextPort.Text) = False Then
+        If Integer.TryParse(TextPort.Text, Nothing) = False Then
             MessageBox.Show(CommonConfiguration.Localize("Please enter a valid port number", Nothing), CommonConfiguration.Localize("Please check the number provided...", Nothing), MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Else
             MainForm.SetStatusWorking()

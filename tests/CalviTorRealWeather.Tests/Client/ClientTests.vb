@@ -183,7 +183,9 @@ Namespace Client
                 With lHost.Window.Fs9SettingsPnl
                     .TextPort.Text = "bridge"
                     ClientHost.Click(.LinkNext)
-                    Assert.Equal({"Please enter a valid port number"}, lDialogs.Texts)
+                    .TextPort.Text = "6000.5"
+                    ClientHost.Click(.LinkNext)
+                    Assert.Equal({"Please enter a valid port number", "Please enter a valid port number"}, lDialogs.Texts)
                     Assert.Equal("6000", Saved("Fs9", "NetworkBridgePort"))
 
                     .CheckUseNetworkBridge.Checked = True
@@ -197,7 +199,7 @@ Namespace Client
                         .EntryList.SelectedIndex = 0
                         ClientHost.Click(.TestLink)
                     End With
-                    Assert.Equal({"Please enter a valid port number", "The daemon is operational", "The daemon is operational"}, lDialogs.Texts)
+                    Assert.Equal({"Please enter a valid port number", "Please enter a valid port number", "The daemon is operational", "The daemon is operational"}, lDialogs.Texts)
                     ClientHost.Click(.LinkNext)
                 End With
                 Assert.Same(lHost.Window.StartUpPnl, lHost.ShownPanel)
