@@ -1408,7 +1408,7 @@ Public Class FlightPlan
         Catch ex As Exception
             Return False
         End Try
-        For Each lCurrentNode As XmlNode In lDocument.ChildNodes
+        For Each lCurrentNode As XmlNode In lDocument.DocumentElement.ChildNodes
             If lCurrentNode.NodeType <> XmlNodeType.Element Then
                 Continue For
             End If
