@@ -206,7 +206,7 @@ Partial Class Fs9SettingsPanel
         Me.LinkVisibility.Size = New System.Drawing.Size(204, 21)
         Me.LinkVisibility.TabIndex = 44
         Me.LinkVisibility.TabStop = True
-        Me.LinkVisibility.Text = "Network bridges..."
+        Me.LinkVisibility.Text = "Visibility..."
         Me.LinkVisibility.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.LinkVisibility.VisitedLinkColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(102, Byte), Integer), CType(CType(204, Byte), Integer))
         '
@@ -222,7 +222,7 @@ Partial Class Fs9SettingsPanel
         Me.LinkNetworkBridge.Size = New System.Drawing.Size(204, 21)
         Me.LinkNetworkBridge.TabIndex = 43
         Me.LinkNetworkBridge.TabStop = True
-        Me.LinkNetworkBridge.Text = "Visibility..."
+        Me.LinkNetworkBridge.Text = "Network bridges..."
         Me.LinkNetworkBridge.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.LinkNetworkBridge.VisitedLinkColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(102, Byte), Integer), CType(CType(204, Byte), Integer))
         '

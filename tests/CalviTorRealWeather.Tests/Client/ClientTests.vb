@@ -188,6 +188,8 @@ Namespace Client
                     Assert.Equal({"Please enter a valid port number", "Please enter a valid port number"}, lDialogs.Texts)
                     Assert.Equal("6000", Saved("Fs9", "NetworkBridgePort"))
 
+                    ClientHost.Click(.PanelSettings.Controls.OfType(Of LinkLabel).Single(Function(qLink) qLink.Text = "Network bridges..."))
+                    Assert.True(.PanelNetworkBridge.Visible)
                     .CheckUseNetworkBridge.Checked = True
                     .TextPort.Text = lBridge.Port.ToString
                     ClientHost.Click(.LinkTestConnection)
