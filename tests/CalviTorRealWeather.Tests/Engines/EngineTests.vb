@@ -103,12 +103,13 @@ Namespace Engines
             lEngine.Start(mRecipient)
             Assert.True(mRecipient.WaitFor("InitialWeatherSetCompleted"))
             Assert.Equal({"LSZB", "LSZH"}, Simulator.Stations.Keys.OrderBy(Function(q) q))
-            Assert.True(Simulator.Observations.Values.Any(Function(q) q.StartsWith("LSZH")))
+            Dim lObservation As String = Simulator.Observations.Values.FirstOrDefault(Function(q) q.StartsWith("LSZH"))
+            Assert.NotNull(lObservation)
             Assert.False(Simulator.Observations.Values.Any(Function(q) q.StartsWith("EGLL")))
             ' The visibility layers are written as "...,L<lower boundary>,<depth>", with no group separators.
-            Assert.DoesNotMatch(",L\d+,\d+,\d", Simulator.Observations.Values.First(Function(q) q.StartsWith("LSZH")))
+            Assert.DoesNotMatch(",L\d+,\d+,\d", lObservation)
             ' The smoothing pass counts the layers read back; a count that differs sends the weather again.
-            Assert.Equal(1, CInt(GetType(EspWeatherEngine).GetMethod("GetExtendedMetarCloudLayerCount", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lEngine, {Simulator.Observations.Values.First(Function(q) q.StartsWith("LSZH"))})))
+            Assert.Equal(1, CInt(GetType(EspWeatherEngine).GetMethod("GetExtendedMetarCloudLayerCount", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lEngine, {lObservation})))
             Assert.Equal({"CalviTor Real Weather", "Refresh Weather"}, Simulator.MenuItems)
 
             ' A click on the menu item sets the weather again.
